@@ -1,0 +1,21 @@
+Imports System.Globalization
+Imports System.Windows.Data
+
+Namespace Converters
+Public Class InverseBooleanConverter
+    Implements IValueConverter
+
+    Public Function Convert(ByVal value As Object, ByVal targetType As System.Type, ByVal parameter As Object, ByVal culture As System.Globalization.CultureInfo) As Object Implements System.Windows.Data.IValueConverter.Convert
+        If TypeOf value Is Boolean Then
+            ' Non-Boolean input, including Nothing, throws instead of passing through.
+            Return CType(value, Boolean) = False
+        Else
+            Throw New ArgumentException()
+        End If
+    End Function
+
+    Public Function ConvertBack(ByVal value As Object, ByVal targetType As System.Type, ByVal parameter As Object, ByVal culture As System.Globalization.CultureInfo) As Object Implements System.Windows.Data.IValueConverter.ConvertBack
+        Throw New NotImplementedException
+    End Function
+End Class
+End Namespace
