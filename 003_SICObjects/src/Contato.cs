@@ -121,7 +121,7 @@ namespace SIC.Objects
         {
             #region "Declaração de Variáveis"
 
-            private System.Windows.Media.Imaging.BitmapImage _Imagem;
+            private System.Drawing.Image _Imagem;
             private float _Taxa;
             private float _X;
             private float _Y;
@@ -139,11 +139,11 @@ namespace SIC.Objects
             #endregion
             #region "Propriedades"
 
-            public System.Windows.Media.Imaging.BitmapImage Imagem
+            public System.Drawing.Image Imagem
             {
                 get
                 {
-                    System.Windows.Media.Imaging.BitmapImage Value = default(System.Windows.Media.Imaging.BitmapImage);
+                    System.Drawing.Image Value = default(System.Drawing.Image);
                     Value = _Imagem;
                     return Value;
                 }

@@ -692,7 +692,7 @@ Public Class Contatos
                 _Database.Create_Parameter("@PRM1", Contato, DbType.UInt32)
                 _Database.Create_Parameter("@PRM2", Item.Item, DbType.UInt32)
                 _Database.Create_Parameter("@PRM3", Item.Nome, DbType.String)
-                _Database.Create_Parameter("@PRM4", Item.Telefone, DbType.String)
+                _Database.Create_Parameter("@PRM4", Item.Numero, DbType.String)
                 _Database.Create_Parameter("@PRM5", Item.Email, DbType.String)
                 _Database.Create_Parameter("@PRM6", Item.Cargo, DbType.String)
 

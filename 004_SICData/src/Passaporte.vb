@@ -65,7 +65,7 @@ Public Class Passaporte
         Try
             _Database.CommandText = "INSERT INTO Passaporte VALUES (@PRM1,@PRM2,@PRM3,@PRM4,@PRM5,@PRM6,@PRM7)"
             _Database.Create_Parameter("@PRM1", Item.Codigo, DbType.Byte)
-            _Database.Create_Parameter("@PRM2", Geral.Functions.MD5(Item.Passaporte), DbType.String)
+            _Database.Create_Parameter("@PRM2", Geral.Functions.MD5(Item.Senha), DbType.String)
             _Database.Create_Parameter("@PRM3", Item.Lembrete, DbType.String)
             _Database.Create_Parameter("@PRM4", Item.Email, DbType.String)
             _Database.Create_Parameter("@PRM5", String.Empty, DbType.String)

@@ -107,7 +107,7 @@ Public Class Passaporte
             End If
 
             ' Passwords shorter than three characters are rejected.
-            If Item.Passaporte.Length < 3 Then
+            If Item.Senha.Length < 3 Then
                 Erros &= My.Resources.Strings.PASSAPORTE_INVALIDO & vbNewLine
             End If
 

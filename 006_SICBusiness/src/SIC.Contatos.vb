@@ -100,7 +100,7 @@ Partial Public Class Contatos
                         ContatoTelefone = New Contato.Telefone()
                         ContatoTelefone.Item = DataTable.Rows(i).Item("Item")
                         ContatoTelefone.Nome = DataTable.Rows(i).Item("ContatosTelefones.Nome")
-                        ContatoTelefone.Telefone = DataTable.Rows(i).Item("Telefone")
+                        ContatoTelefone.Numero = DataTable.Rows(i).Item("Telefone")
                         ContatoTelefone.Email = DataTable.Rows(i).Item("Email")
                         Item.Telefones.Add(ContatoTelefone)
                     Else
@@ -200,7 +200,7 @@ Partial Public Class Contatos
                         ContatoTelefone = New Contato.Telefone()
                         ContatoTelefone.Item = DataTable.Rows(i).Item("Item")
                         ContatoTelefone.Nome = DataTable.Rows(i).Item("ContatosTelefones.Nome")
-                        ContatoTelefone.Telefone = DataTable.Rows(i).Item("Telefone")
+                        ContatoTelefone.Numero = DataTable.Rows(i).Item("Telefone")
                         ContatoTelefone.Email = DataTable.Rows(i).Item("Email")
                         Item.Telefones.Add(ContatoTelefone)
                     Else

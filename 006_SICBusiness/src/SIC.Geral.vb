@@ -67,12 +67,12 @@ Public Module Geral
     ''' Reads the Sistema row with code 1. Its name and version parts come back as upper-cased
     ''' strings.
     ''' </summary>
-    Public Function Verificar_BD() As Sistema
+    Public Function Verificar_BD() As Objects.Sistema
 
         Try
             Dim Sistema As DataTable = New Data.Sistema().GetByCodigo(1).Tables(0)
             If Sistema.Rows.Count > 0 Then
-                Return New Sistema With {.Nome = Sistema.Rows(0).Item("Nome").ToString.ToUpper, _
+                Return New Objects.Sistema With {.Nome = Sistema.Rows(0).Item("Nome").ToString.ToUpper, _
                                          .Version_Major = Sistema.Rows(0).Item("Version_Major").ToString.ToUpper, _
                                          .Version_Minor = Sistema.Rows(0).Item("Version_Minor").ToString.ToUpper, _
                                          .Version_Revision = Sistema.Rows(0).Item("Version_Revision").ToString.ToUpper}
