@@ -154,7 +154,7 @@ Public Class DoubleBufferedListBox
             Dim Acanhado As Boolean = False
             ' Only month and day are compared, so the year of birth is ignored. An unset date,
             ' equal to Nothing, never matches.
-            If (Item.DataNascimento <> Nothing AndAlso (Month(Item.DataNascimento) = Month(Today) And Day(Item.DataNascimento) = Day(Today))) Then Acanhado = True
+            If (Item.DataNascimento <> Nothing AndAlso (Month(Item.DataNascimento) = Month(Today) And DateAndTime.Day(Item.DataNascimento) = DateAndTime.Day(Today))) Then Acanhado = True
 
             ' View 0 always draws the full layout and view 1 draws it only for the selected row.
             ' Every other case gets the single-line layout in the Else branch.
@@ -228,7 +228,7 @@ Public Class DoubleBufferedListBox
 
                     'Desenhando os telefones
                     Overlay.DrawString(Telefone.Nome, Fonte, New SolidBrush(ForeColor), TelefoneRectCoordinate, LeftStringFormat)
-                    Overlay.DrawString(Telefone.Telefone, Fonte, New SolidBrush(ForeColor), TelefoneTelRectCoordinate, LeftStringFormat)
+                    Overlay.DrawString(Telefone.Numero, Fonte, New SolidBrush(ForeColor), TelefoneTelRectCoordinate, LeftStringFormat)
 
                     TelefoneX += 1
                     TelefoneY += 13
@@ -250,7 +250,7 @@ Public Class DoubleBufferedListBox
                 Overlay.DrawImage(Sistema.Flags(Item.T_Categoria.Cor), e.Bounds.Right - 45, 22, 24, 24)
 
                 ' The right-hand icons are spaced 35 px apart, at Right minus 45, 80, 115 and 150.
-                If (Item.Tipo = SIC.Objects.Contato.eTipo.PESSOA) Then
+                If (Item.Tipo = SIC.Objects.Contato.eTipo.FISICA) Then
                     Overlay.DrawImage(My.Resources.user1, e.Bounds.Right - 80, 22, 24, 24)
                 Else
                     Overlay.DrawImage(My.Resources.factory, e.Bounds.Right - 80, 22, 24, 24)
@@ -276,7 +276,7 @@ Public Class DoubleBufferedListBox
                     LastAccessTime = ""
 
                     'Formata a data
-                    LastAccessData = Format(Item.UltimoAcesso, My.Resources.Strings.DATE_FORMAT)
+                    LastAccessData = Strings.Format(Item.UltimoAcesso, My.Resources.Strings.DATE_FORMAT)
                     LastAccessTime = FormatDateTime(Item.UltimoAcesso, DateFormat.LongTime)
 
                     Overlay.DrawImage(My.Resources.star_disabled, e.Bounds.Right - 150, 22, 24, 24)
@@ -296,7 +296,7 @@ Public Class DoubleBufferedListBox
 
                 Overlay.DrawImage(My.Resources.default_phone_icon, e.Bounds.Left + 2, 2, 16, 16)
                 Overlay.DrawString(Item.Nome, New Font("Arial", 8, FontStyle.Bold), New SolidBrush(ForeColor), New RectangleF(e.Bounds.Left + 20, 3, 340, 15), LeftStringFormat)
-                Overlay.DrawString(Item.Telefones.Item(0).Telefone, New Font("Arial", 8, FontStyle.Bold), New SolidBrush(ForeColor), New RectangleF(e.Bounds.Left + 370, 3, 180, 15), LeftStringFormat)
+                Overlay.DrawString(Item.Telefones.Item(0).Numero, New Font("Arial", 8, FontStyle.Bold), New SolidBrush(ForeColor), New RectangleF(e.Bounds.Left + 370, 3, 180, 15), LeftStringFormat)
 
                 If (Style = eStyle.FAVORITOS) Then
                     Overlay.DrawImage(My.Resources.star_yellow_16x16, e.Bounds.Right - 90, 2, 16, 16)
@@ -307,7 +307,7 @@ Public Class DoubleBufferedListBox
                     LastAccessTime = ""
 
                     'Formata a data
-                    LastAccessData = Format(Item.UltimoAcesso, My.Resources.Strings.DATE_FORMAT)
+                    LastAccessData = Strings.Format(Item.UltimoAcesso, My.Resources.Strings.DATE_FORMAT)
                     LastAccessTime = FormatDateTime(Item.UltimoAcesso, DateFormat.LongTime)
 
                     'last_access
@@ -316,7 +316,7 @@ Public Class DoubleBufferedListBox
                 Else
                     Overlay.DrawImage(Sistema.Flags16(Item.T_Categoria.Cor), e.Bounds.Right - 30, 2, 16, 16)
 
-                    If (Item.Tipo = SIC.Objects.Contato.eTipo.PESSOA) Then
+                    If (Item.Tipo = SIC.Objects.Contato.eTipo.FISICA) Then
                         Overlay.DrawImage(My.Resources.user1_16x16, e.Bounds.Right - 50, 2, 16, 16)
                     Else
                         Overlay.DrawImage(My.Resources.factory_16x16, e.Bounds.Right - 50, 2, 16, 16)

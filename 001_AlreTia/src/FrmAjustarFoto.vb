@@ -116,6 +116,16 @@ Public Class FrmAjustarFoto
 
     End Sub
 
+    Private Sub PicFoto_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs)
+
+        'Guarda onde a foto foi pega, para que ela acompanhe o mouse sem saltar
+        If e.Button = Windows.Forms.MouseButtons.Left Then
+            Cordinates = New Point(-e.X, -e.Y)
+            Me.Cursor = System.Windows.Forms.Cursors.SizeAll
+        End If
+
+    End Sub
+
     Private Sub PicFoto_MouseUp(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles PicFoto.MouseUp
 
         'Cursor 

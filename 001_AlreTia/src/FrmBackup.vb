@@ -124,7 +124,7 @@ Public Class FrmBackup
 
         If (LstBackups.SelectedItems.Count > 0) Then
             ' Only rows of type Criar point to a backup file. SubItems(3) holds its path.
-            If (LstBackups.SelectedItems(0).SubItems(2).Tag = Objects.Backup.eTipo.Criar) Then
+            If (LstBackups.SelectedItems(0).SubItems(2).Tag = Objects.Backup.eTipo.CRIACAO) Then
                 If Verificar_Licenca() Then
                     Me.Filename = LstBackups.SelectedItems(0).SubItems(3).Text
                     Preparar_Restauracao()
@@ -143,7 +143,7 @@ Public Class FrmBackup
 
         If (LstBackups.SelectedItems.Count > 0) Then
             ' Only Criar rows are restorable. SubItems(3) is the file path column.
-            If (LstBackups.SelectedItems(0).SubItems(2).Tag = Objects.Backup.eTipo.Criar) Then
+            If (LstBackups.SelectedItems(0).SubItems(2).Tag = Objects.Backup.eTipo.CRIACAO) Then
                 Me.Filename = LstBackups.SelectedItems(0).SubItems(3).Text
                 Preparar_Restauracao()
             End If
@@ -207,7 +207,7 @@ Public Class FrmBackup
                 Binder.SubItems.Add(FormatDateTime(Ln("Data"), DateFormat.LongTime))
                 ' Tag keeps the raw Tipo value, so handlers compare against eTipo rather than the
                 ' translated text. Column order is date 0, time 1, type 2, file 3, computer 4.
-                Dim SubItem As ListViewItem.ListViewSubItem = Binder.SubItems.Add(IIf(Ln("Tipo") = Objects.Backup.eTipo.Criar, My.Resources.Strings.CRIACAO, My.Resources.Strings.RESTAURACAO))
+                Dim SubItem As ListViewItem.ListViewSubItem = Binder.SubItems.Add(IIf(Ln("Tipo") = Objects.Backup.eTipo.CRIACAO, My.Resources.Strings.CRIACAO, My.Resources.Strings.RESTAURACAO))
                 SubItem.Tag = Ln("Tipo")
                 Binder.SubItems.Add(Ln("Arquivo").ToString)
                 Binder.SubItems.Add(Ln("Computador").ToString)
@@ -248,7 +248,7 @@ Public Class FrmBackup
 
                     Dim ItemBackup As New Objects.Backup
                     ItemBackup.Data = Me.Data
-                    ItemBackup.Tipo = Objects.Backup.eTipo.Criar
+                    ItemBackup.Tipo = Objects.Backup.eTipo.CRIACAO
                     ItemBackup.Arquivo = Me.Filename
                     ItemBackup.Computador = My.Computer.Name
 
@@ -360,7 +360,7 @@ Public Class FrmBackup
                     ' touched.
                     If Passaporte.Rows.Count > 0 Then
                         Dim PassaporteItem As New Objects.Passaporte
-                        PassaporteItem.Passaporte = Passaporte.Rows(0).Item("Passaporte")
+                        PassaporteItem.Senha = Passaporte.Rows(0).Item("Passaporte")
                         PassaporteItem.Lembrete = Passaporte.Rows(0).Item("Lembrete")
 
                         If Not Solicitar_Passaporte(PassaporteItem) Then
@@ -437,7 +437,7 @@ Public Class FrmBackup
                         ' A restore is logged with the current time, not Me.Data, which only the
                         ' create path sets.
                         ItemBackup.Data = Now
-                        ItemBackup.Tipo = Objects.Backup.eTipo.Restaurar
+                        ItemBackup.Tipo = Objects.Backup.eTipo.RESTAURACAO
                         ItemBackup.Arquivo = Me.Filename
                         ItemBackup.Computador = My.Computer.Name
 
@@ -555,7 +555,7 @@ Public Class FrmBackup
     Private Sub LstBackups_MouseClick(sender As Object, e As System.Windows.Forms.MouseEventArgs) Handles LstBackups.MouseClick
 
         If e.Button = Windows.Forms.MouseButtons.Right AndAlso Me.LstBackups.SelectedItems.Count > 0 Then
-            If Me.LstBackups.SelectedItems(0).SubItems(2).Tag = Objects.Backup.eTipo.Criar Then
+            If Me.LstBackups.SelectedItems(0).SubItems(2).Tag = Objects.Backup.eTipo.CRIACAO Then
                 Me.RestaurarBackupToolStripMenuItem.Enabled = True
             Else
                 Me.RestaurarBackupToolStripMenuItem.Enabled = False
@@ -573,7 +573,7 @@ Public Class FrmBackup
     Private Sub AbrirPastaToolStripMenuItem_Click(sender As System.Object, e As System.EventArgs) Handles AbrirPastaToolStripMenuItem.Click
 
         If (Me.LstBackups.SelectedItems.Count > 0) Then
-            If (Me.LstBackups.SelectedItems(0).SubItems(1).Tag = Objects.Backup.eTipo.Criar) Then
+            If (Me.LstBackups.SelectedItems(0).SubItems(1).Tag = Objects.Backup.eTipo.CRIACAO) Then
                 Try
                     Dim Dir As String = Nothing
                     Dir = IO.Path.GetDirectoryName(Me.LstBackups.SelectedItems(0).SubItems(3).Text)

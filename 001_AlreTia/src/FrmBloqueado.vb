@@ -13,7 +13,7 @@ Public Class FrmBloqueado
         ESQUECEU
     End Enum
 
-    Private Passaporte As New Passaporte
+    Private Passaporte As New SIC.Business.Passaporte
     Private _State As eState
 #End Region
 
@@ -236,11 +236,11 @@ Public Class FrmBloqueado
 
                     ' Any other language leaves Idioma at its default value.
                     Select Case Sistema.CurrentLanguage
-                        Case Geral.eLanguage.PT_BR
+                        Case SIC.Objects.Geral.eLanguage.PORTUGUES
                             Idioma = Services.IAlreTia.eLanguage.PT_BR
-                        Case Geral.eLanguage.EN_US
+                        Case SIC.Objects.Geral.eLanguage.INGLES
                             Idioma = Services.IAlreTia.eLanguage.EN_US
-                        Case Geral.eLanguage.ES_ES
+                        Case SIC.Objects.Geral.eLanguage.ESPANHOL
                             Idioma = Services.IAlreTia.eLanguage.ES_ES
                     End Select
 

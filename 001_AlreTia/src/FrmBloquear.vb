@@ -227,7 +227,7 @@ Partial Public Class FrmBloquear
         Dim Passaporte As New SIC.Objects.Passaporte
         With Passaporte
             .Codigo = 1
-            .Passaporte = TxtPassaporte.Text
+            .Senha = TxtPassaporte.Text
             .Lembrete = TxtLembrete.Text
             .Email = TxtEmail.Text
         End With

@@ -1,4 +1,5 @@
 Imports SIC.Business
+Imports Geral = SIC.Objects.Geral
 Imports SIC.Objects
 Imports SIC.Functions
 Imports System.ComponentModel
@@ -143,19 +144,19 @@ Public Class FrmContatos
 
                     Habilitar_Campos(False)
 
-                Case Geral.eStatus.Ler
+                Case Geral.eStatus.LENDO
 
                     LblStatus.Text = My.Resources.Strings.STATUS_LENDO
                     Habilitar_Campos(False)
                     Me.UseWaitCursor = True
 
-                Case Geral.eStatus.Gravar
+                Case Geral.eStatus.GRAVANDO
 
                     LblStatus.Text = My.Resources.Strings.STATUS_GRAVANDO
                     Habilitar_Campos(False)
                     Me.UseWaitCursor = True
 
-                Case Geral.eStatus.Excluir
+                Case Geral.eStatus.EXCLUINDO
                     LblStatus.Text = My.Resources.Strings.STATUS_EXCLUINDO
                     Habilitar_Campos(False)
                     Me.UseWaitCursor = True
@@ -344,7 +345,7 @@ Public Class FrmContatos
             LblPressione.Visible = False
         ElseIf sender Is TxtDataNascimento Then
             If TxtDataNascimento.Text.Trim() <> "" Then
-                If Sistema.CurrentLanguage = Geral.eLanguage.POR_US Then
+                If Sistema.CurrentLanguage = Geral.eLanguage.INGLES Then
                     TxtDataNascimento.Text = Sistema.Functions.Data_Editada_EN(TxtDataNascimento.Text)
                 Else
                     TxtDataNascimento.Text = Sistema.Functions.Data_Editada(TxtDataNascimento.Text)
@@ -375,8 +376,8 @@ Public Class FrmContatos
                 End If
             End If
         ElseIf sender Is TxtCEP Then
-            ' CEP formatting is applied only for the POR_BR language.
-            If Sistema.CurrentLanguage = Geral.eLanguage.POR_BR Then
+            ' CEP formatting is applied only for the Portuguese language.
+            If Sistema.CurrentLanguage = Geral.eLanguage.PORTUGUES Then
                 TxtCEP.Text = Sistema.Functions.CEP_Editado(TxtCEP.Text)
             End If
         End If
@@ -498,7 +499,7 @@ Public Class FrmContatos
 
         Try
 
-            Status = Geral.eStatus.Ler
+            Status = Geral.eStatus.LENDO
 
             Dim dsContatos As DataSet = Data.GetByNome(TxtNome.Text.Trim)
             With dsContatos.Tables(0)
@@ -598,14 +599,14 @@ Public Class FrmContatos
             Dim Telefone As New Contato.Telefone
             Telefone.Item = Row.Item("Item")
             Telefone.Nome = Row.Item("Nome")
-            Telefone.Telefone = Row.Item("Telefone")
+            Telefone.Numero = Row.Item("Telefone")
             Telefone.Email = Row.Item("Email")
             Telefone.Cargo = Row.Item("Cargo")
             ' Phones are listed in the order the query returns them. Item 1 is shown navy as the
             ' default.
             Dim LstItem As ListViewItem = Me.LstTelefones.Items.Add(Telefone.Item)
             LstItem.SubItems.Add(Telefone.Nome)
-            LstItem.SubItems.Add(Telefone.Telefone)
+            LstItem.SubItems.Add(Telefone.Numero)
             LstItem.SubItems.Add(Telefone.Email)
             LstItem.SubItems.Add(Telefone.Cargo)
             LstItem.Tag = Telefone
@@ -618,7 +619,7 @@ Public Class FrmContatos
     Public Sub Gravar()
         Try
 
-            Status = Geral.eStatus.Gravar
+            Status = Geral.eStatus.GRAVANDO
 
             Dim Contato As New SIC.Objects.Contato
             Contato.Codigo = Me.Codigo
@@ -746,7 +747,7 @@ Public Class FrmContatos
         ' DefaultButton2 makes No the default answer, so Enter alone never deletes.
         If MsgBox(My.Resources.Strings.QUESTION_EXCLUIR & vbCrLf & TxtNome.Text, MsgBoxStyle.YesNo + MsgBoxStyle.DefaultButton2 + MsgBoxStyle.Question, "AlreTia PRO 2014.3.2") = MsgBoxResult.Yes Then
             Try
-                Status = Geral.eStatus.Excluir
+                Status = Geral.eStatus.EXCLUINDO
                 Data.Delete(Codigo)
                 Limpar_Campos()
                 Status = Geral.eStatus.Pronto
@@ -965,7 +966,7 @@ Public Class FrmContatos
         Dim Categoria As New Categoria
         Categoria.Codigo = 0
         Categoria.Descricao = My.Resources.Strings.SEM_CATEGORIA.ToUpper
-        Categoria.Cor = SIC.Objects.Categoria.eCor.Transparente
+        Categoria.Cor = SIC.Objects.Categoria.eCor.NENHUMA
         Categoria.Status = True
         CmbCategoria.Items.Add(Categoria)
         Try
@@ -1139,7 +1140,7 @@ Public Class FrmContatos
             Dim Telefone As Contato.Telefone = FrmTelefones.Item
             Dim LstItem As New ListViewItem(Telefone.Item)
             LstItem.SubItems.Add(Telefone.Nome)
-            LstItem.SubItems.Add(Telefone.Telefone)
+            LstItem.SubItems.Add(Telefone.Numero)
             LstItem.SubItems.Add(Telefone.Email)
             LstItem.SubItems.Add(Telefone.Cargo)
             LstItem.Tag = Telefone
@@ -1167,7 +1168,7 @@ Public Class FrmContatos
                 Dim Telefone As Contato.Telefone = FrmTelefones.Item
                 LstItem.Text = Telefone.Item
                 LstItem.SubItems(1).Text = Telefone.Nome
-                LstItem.SubItems(2).Text = Telefone.Telefone
+                LstItem.SubItems(2).Text = Telefone.Numero
                 LstItem.SubItems(3).Text = Telefone.Email
                 LstItem.SubItems(4).Text = Telefone.Cargo
                 LstItem.Tag = Telefone

@@ -174,10 +174,10 @@ Public Class FrmImportar
                                     If Not (xRowC("CNPJ").ToString.Trim = String.Empty) Then
 
                                         If Sistema.Functions.CNPJ_Correto(xRowC("CNPJ").ToString.Trim) Then
-                                            C.Tipo = Contato.eTipo.JuridicaPrivada
+                                            C.Tipo = Contato.eTipo.JURIDICA
                                             C.CNPJCPF = xRowC("CNPJ").ToString.Trim
                                         ElseIf Sistema.Functions.CPF_Correto(xRowC("CNPJ").ToString.Trim) Then
-                                            C.Tipo = Contato.eTipo.FisicaPrivada
+                                            C.Tipo = Contato.eTipo.FISICA
                                             C.CNPJCPF = xRowC("CNPJ").ToString.Trim
                                         End If
 
@@ -197,7 +197,7 @@ Public Class FrmImportar
                                 C.Observacoes = xRowC("Observacoes")
 
                             Else
-                                C.Tipo = Contato.eTipo.FisicaPrivada
+                                C.Tipo = Contato.eTipo.FISICA
                                 C.CNPJCPF = String.Empty
                                 ' Esta versão não tem muitos dados
                                 If xRowC("Obs") IsNot DBNull.Value Then C.Observacoes = xRowC("Obs")
@@ -295,7 +295,7 @@ Public Class FrmImportar
                     ' and rolls back the whole import.
                     ICT.Item = CByte(New_TelefonesCol.Count + 1)
                     ICT.Nome = My.Resources.Strings.TELEFONE + " #" + CStr(ICT.Item)
-                    ICT.Telefone = T.Trim
+                    ICT.Numero = T.Trim
 
                     New_TelefonesCol.Add(ICT)
 
@@ -305,7 +305,7 @@ Public Class FrmImportar
                         ICT = New Contato.Telefone
                         ICT.Item = CByte(New_TelefonesCol.Count + 1)
                         ICT.Nome = My.Resources.Strings.TELEFONE + " #" + CStr(ICT.Item)
-                        ICT.Telefone = Microsoft.VisualBasic.Left(T, T.Length - 1).Trim
+                        ICT.Numero = Microsoft.VisualBasic.Left(T, T.Length - 1).Trim
 
                         New_TelefonesCol.Add(ICT)
 
@@ -317,7 +317,7 @@ Public Class FrmImportar
             ICT = New Contato.Telefone
             ICT.Item = CByte(New_TelefonesCol.Count + 1)
             ICT.Nome = My.Resources.Strings.TELEFONE + " #" + CStr(ICT.Item)
-            ICT.Telefone = Telefone
+            ICT.Numero = Telefone
             New_TelefonesCol.Add(ICT)
         End If
 

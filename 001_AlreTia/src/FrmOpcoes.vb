@@ -40,7 +40,7 @@ Public Class FrmOpcoes
                 End Try
             Catch ex As Exception
                 ' If reading DatabaseInfo throws, DBInfo stays Nothing.
-                MsgBox(My.Resources.DB_XML_ERROR, MsgBoxStyle.Critical, "AlreTia PRO 2014.3.2")
+                MsgBox(My.Resources.Strings.DB_XML_ERROR, MsgBoxStyle.Critical, "AlreTia PRO 2014.3.2")
             End Try
 
 
@@ -152,7 +152,7 @@ Public Class FrmOpcoes
                 Catch ex As DatabaseNewerException
                     Throw
                 Catch ex As DatabaseOlderException
-                    If MsgBox(My.Resources.DB_OLDER, MsgBoxStyle.Question + MsgBoxStyle.YesNo, "AlreTia PRO 2014.3.2") = MsgBoxResult.Yes Then
+                    If MsgBox(My.Resources.Strings.DB_OLDER, MsgBoxStyle.Question + MsgBoxStyle.YesNo, "AlreTia PRO 2014.3.2") = MsgBoxResult.Yes Then
                         Dim UPDATER As String = My.Application.Info.DirectoryPath + "\SIC.Updater.exe"
 
                         ' Arguments are the language as a byte, a space, then the path in quotes
@@ -164,11 +164,11 @@ Public Class FrmOpcoes
                         ' A non-zero updater exit code, or a No to the prompt, becomes a
                         ' DatabaseException. The outer catch shows its message.
                         If Not Prc.ExitCode = 0 Then
-                            Throw New DatabaseException(My.Resources.DB_INVALID)
+                            Throw New DatabaseException(My.Resources.Strings.DB_INVALID)
                         End If
 
                     Else
-                        Throw New DatabaseException(My.Resources.DB_INVALID)
+                        Throw New DatabaseException(My.Resources.Strings.DB_INVALID)
                     End If
                 Catch ex As Exception
                     Throw
@@ -191,7 +191,7 @@ Public Class FrmOpcoes
                         BW_Binary.Close()
                     End With
 
-                    MsgBox(My.Resources.REINICIAR_SISTEMA, MsgBoxStyle.Information, "AlreTia PRO 2014.3.2")
+                    MsgBox(My.Resources.Strings.REINICIAR_SISTEMA, MsgBoxStyle.Information, "AlreTia PRO 2014.3.2")
 
                     ' The running program keeps the old settings. The new file is only read after
                     ' the restart the message asks for. When Erro is set, End stops the whole
@@ -218,7 +218,7 @@ Public Class FrmOpcoes
             My.Settings.ViewType = ViewType
             My.Settings.Save()
         Catch ex As DatabaseNewerException
-            If MsgBox(My.Resources.DB_NEWER, MsgBoxStyle.Question + MsgBoxStyle.YesNo, "AlreTia PRO 2014.3.2") = MsgBoxResult.Yes Then
+            If MsgBox(My.Resources.Strings.DB_NEWER, MsgBoxStyle.Question + MsgBoxStyle.YesNo, "AlreTia PRO 2014.3.2") = MsgBoxResult.Yes Then
                 Process.Start("http://www.vendor.example/alretia/")
             End If
             DatabaseInfo = DBInfo
@@ -280,10 +280,10 @@ Public Class FrmOpcoes
 
 #Region " Carregar Idiomas "
     Private Sub Carregar_Idiomas()
-        LstIdiomas.Items.Add(New Idioma(eLanguage.Portugues, My.Resources.PORTUGUES, My.Resources.PORTUGUES_COMPLETO, My.Resources.flag_brazil))
-        LstIdiomas.Items.Add(New Idioma(eLanguage.Italiano, My.Resources.TALIAN, My.Resources.TALIAN_COMPLETO, My.Resources.flag_talian))
-        LstIdiomas.Items.Add(New Idioma(eLanguage.Ingles, My.Resources.INGLES, My.Resources.INGLES_COMPLETO, My.Resources.flag_usa))
-        LstIdiomas.Items.Add(New Idioma(eLanguage.Espanhol, My.Resources.ESPANHOL, My.Resources.ESPANHOL_COMPLETO, My.Resources.flag_spain))
+        LstIdiomas.Items.Add(New Idioma(eLanguage.Portugues, My.Resources.Strings.PORTUGUES, My.Resources.Strings.PORTUGUES_COMPLETO, My.Resources.flag_brazil))
+        LstIdiomas.Items.Add(New Idioma(eLanguage.TALIAN, My.Resources.Strings.TALIAN, My.Resources.Strings.TALIAN_COMPLETO, My.Resources.flag_talian))
+        LstIdiomas.Items.Add(New Idioma(eLanguage.Ingles, My.Resources.Strings.INGLES, My.Resources.Strings.INGLES_COMPLETO, My.Resources.flag_usa))
+        LstIdiomas.Items.Add(New Idioma(eLanguage.Espanhol, My.Resources.Strings.ESPANHOL, My.Resources.Strings.ESPANHOL_COMPLETO, My.Resources.flag_spain))
     End Sub
 #End Region
 
@@ -304,7 +304,7 @@ Public Class FrmOpcoes
         CurrentLanguage = CByte(LstIdiomas.SelectedItem.Codigo)
 
         Select Case CurrentLanguage
-            Case eLanguage.Portugues, eLanguage.Italiano
+            Case eLanguage.Portugues, eLanguage.TALIAN
                 ' Saved immediately; Fechar only restores CurrentLanguage, not these settings.
                 My.Settings.CNPJCPF = True
                 My.Settings.IERG = True
@@ -317,14 +317,14 @@ Public Class FrmOpcoes
 
         ' Indexes 0 to 3 follow the order in Carregar_Idiomas. Reordering that list means changing
         ' these lines too.
-        LstIdiomas.Items(0).Nome = My.Resources.PORTUGUES
-        LstIdiomas.Items(0).Completo = My.Resources.PORTUGUES_COMPLETO
-        LstIdiomas.Items(1).Nome = My.Resources.TALIAN
-        LstIdiomas.Items(1).Completo = My.Resources.TALIAN_COMPLETO
-        LstIdiomas.Items(2).Nome = My.Resources.INGLES
-        LstIdiomas.Items(2).Completo = My.Resources.INGLES_COMPLETO
-        LstIdiomas.Items(3).Nome = My.Resources.ESPANHOL
-        LstIdiomas.Items(3).Completo = My.Resources.ESPANHOL_COMPLETO
+        LstIdiomas.Items(0).Nome = My.Resources.Strings.PORTUGUES
+        LstIdiomas.Items(0).Completo = My.Resources.Strings.PORTUGUES_COMPLETO
+        LstIdiomas.Items(1).Nome = My.Resources.Strings.TALIAN
+        LstIdiomas.Items(1).Completo = My.Resources.Strings.TALIAN_COMPLETO
+        LstIdiomas.Items(2).Nome = My.Resources.Strings.INGLES
+        LstIdiomas.Items(2).Completo = My.Resources.Strings.INGLES_COMPLETO
+        LstIdiomas.Items(3).Nome = My.Resources.Strings.ESPANHOL
+        LstIdiomas.Items(3).Completo = My.Resources.Strings.ESPANHOL_COMPLETO
 
         ' Changing item properties does not repaint an owner-drawn list, so it is forced here.
         LstIdiomas.Invalidate()
@@ -370,7 +370,7 @@ Public Class FrmOpcoes
         Try
             Criar_Database_XML()
 
-            MsgBox(My.Resources.REINICIAR_SISTEMA, MsgBoxStyle.Information, "AlreTia PRO 2014.3.2")
+            MsgBox(My.Resources.Strings.REINICIAR_SISTEMA, MsgBoxStyle.Information, "AlreTia PRO 2014.3.2")
             If Erro Then
                 End
             End If
@@ -392,7 +392,7 @@ Public Class FrmOpcoes
             If IO.File.Exists(Str) Then
                 Process.Start(IO.Path.GetDirectoryName(Str))
             Else
-                Throw New Exception(My.Resources.DB_NOT_FOUND)
+                Throw New Exception(My.Resources.Strings.DB_NOT_FOUND)
             End If
         Catch ex As Exception
             MsgBox(ex.Message, MsgBoxStyle.Critical, "AlreTia PRO 2014.3.2")
@@ -402,7 +402,7 @@ Public Class FrmOpcoes
 
 #Region " Método ToolTip1_Popup "
     Private Sub ToolTip1_Popup(sender As Object, e As System.Windows.Forms.PopupEventArgs) Handles ToolTip1.Popup
-        ToolTip1.ToolTipTitle = My.Resources.INFORMACOES
+        ToolTip1.ToolTipTitle = My.Resources.Strings.INFORMACOES
     End Sub
 #End Region
 

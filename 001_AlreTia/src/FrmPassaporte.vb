@@ -37,7 +37,7 @@ Public Class FrmPassaporte
 
     Private Sub BtnConfirmar_Click(sender As Object, e As EventArgs) Handles BtnConfirmar.Click
         Try
-            If (Sistema.Functions.MD5(Me.TxtPassaporte.Text) = Me.Passaporte.Passaporte) Then
+            If (Sistema.Functions.MD5(Me.TxtPassaporte.Text) = Me.Passaporte.Senha) Then
                 Me.DialogResult = Windows.Forms.DialogResult.OK
                 Me.Close()
             Else

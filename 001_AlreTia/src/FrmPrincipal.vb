@@ -308,7 +308,7 @@ Public Class FrmPrincipal
             End If
 
             'Desenhando quadrado indicativo:
-            If Not CmbCategorias.Items(e.Index).Cor = Categoria.eCor.SEM_COR Then
+            If Not CmbCategorias.Items(e.Index).Cor = Categoria.eCor.TODAS Then
                 ' A 14 px square is centred on the row. In a 30 px row starting at Top, it spans
                 ' Top + 8 to Top + 22.
                 e.Graphics.FillRectangle(New SolidBrush(Sistema.Cores(CmbCategorias.Items(e.Index).Cor)), e.Bounds.Left + 2, e.Bounds.Top + (e.Bounds.Bottom - e.Bounds.Top) \ 2 - 7, 14, 14)
@@ -393,7 +393,7 @@ Public Class FrmPrincipal
         Dim Cat As New Categoria
         Cat.Codigo = -1
         Cat.Descricao = My.Resources.Strings.TODAS.ToUpper
-        Cat.Cor = Categoria.eCor.SEM_COR
+        Cat.Cor = Categoria.eCor.TODAS
         Cat.Status = True
 
         CmbCategorias.Items.Add(Cat)
@@ -401,7 +401,7 @@ Public Class FrmPrincipal
         Cat = New Categoria
         Cat.Codigo = Nothing
         Cat.Descricao = My.Resources.Strings.SEM_CATEGORIA.ToUpper
-        Cat.Cor = Categoria.eCor.BRANCA
+        Cat.Cor = Categoria.eCor.NENHUMA
         Cat.Status = True
 
         CmbCategorias.Items.Add(Cat)
@@ -675,7 +675,7 @@ Public Class FrmPrincipal
             ElseIf Me.DataAniversariantes = Today.AddDays(1) Then
                 LblDataAniversariantes.Text = My.Resources.Strings.AMANHA.ToUpper
             Else
-                LblDataAniversariantes.Text = Format(Me.DataAniversariantes, My.Resources.Strings.DATE_FORMAT)
+                LblDataAniversariantes.Text = Strings.Format(Me.DataAniversariantes, My.Resources.Strings.DATE_FORMAT)
             End If
 
             Carregar_Contatos()

@@ -51,7 +51,7 @@ Public Class FrmTelefones
 
     Private Sub Form_Load(sender As System.Object, e As System.EventArgs) Handles MyBase.Load
         If TipoFormulario = eTipoFormulario.EDIT Then
-            TxtTelefone.Text = Item.Telefone
+            TxtTelefone.Text = Item.Numero
             TxtNome.Text = Item.Nome
             TxtEmail.Text = Item.Email
             TxtCargo.Text = Item.Cargo
@@ -62,11 +62,11 @@ Public Class FrmTelefones
 
         ' A failure loading name suggestions is only reported, and the dialog still opens.
         Try
-            Dim NomesDataSet As Data.DataSet = Telefones.GetTopNomes()
+            Dim NomesDataSet As DataSet = Telefones.GetTopNomes()
 
             TxtNome.AutoCompleteMode = AutoCompleteMode.SuggestAppend
             TxtNome.AutoCompleteSource = AutoCompleteSource.CustomSource
-            For Each R As Data.DataRow In NomesDataSet.Tables(0).Rows
+            For Each R As DataRow In NomesDataSet.Tables(0).Rows
                 TxtNome.AutoCompleteCustomSource.Add(R("Nome").ToString)
             Next
 
@@ -112,7 +112,7 @@ Public Class FrmTelefones
                 End If
             End If
 
-            Item.Telefone = TxtTelefone.Text
+            Item.Numero = TxtTelefone.Text
             Item.Nome = TxtNome.Text
             Item.Email = TxtEmail.Text
             Item.Cargo = TxtCargo.Text

@@ -199,10 +199,10 @@ Public MustInherit Class Relatorios
         ''' </summary>
         Private Sub Imprimir_Cabecalho(ByRef e As PrintPageEventArgs)
             e.Graphics.DrawImageUnscaled(My.Resources.Logo_Impressao, e.MarginBounds.Left, e.MarginBounds.Top)
-            e.Graphics.DrawString(My.Resources.RELATORIO_CONTATOS, Fonte_Titulo, Brushes.Navy, e.MarginBounds.Left + 70, e.MarginBounds.Top + 7)
+            e.Graphics.DrawString(My.Resources.Strings.RELATORIO_CONTATOS, Fonte_Titulo, Brushes.Navy, e.MarginBounds.Left + 70, e.MarginBounds.Top + 7)
             e.Graphics.DrawString("AlreTia PRO 2014.3.2", Fonte_Cabecalho, Brushes.Black, e.MarginBounds.Left + 70, e.MarginBounds.Top + 32)
             ' The page number is padded to two digits: 3 prints as 03, 123 as 123.
-            Sistema.Functions.DrawStringRightAligned(e.Graphics, My.Resources.PAGINA & " " & Format(Me.Pagina, "00"), Fonte_Cabecalho, Brushes.Black, e.MarginBounds.Right, e.MarginBounds.Top + 8)
+            Sistema.Functions.DrawStringRightAligned(e.Graphics, My.Resources.Strings.PAGINA & " " & Format(Me.Pagina, "00"), Fonte_Cabecalho, Brushes.Black, e.MarginBounds.Right, e.MarginBounds.Top + 8)
             ' Date.Now is read while each page is drawn, so pages of one job may show different
             ' times.
             Sistema.Functions.DrawStringRightAligned(e.Graphics, FormatDateTime(Date.Now, DateFormat.ShortDate) & " " & FormatDateTime(Date.Now, DateFormat.LongTime), Fonte_Cabecalho, Brushes.Black, e.MarginBounds.Right, e.MarginBounds.Top + 32)
@@ -237,9 +237,9 @@ Public MustInherit Class Relatorios
                 e.Graphics.DrawString(Me.LetraAtual, New Font("Tahoma", 16, FontStyle.Bold), Brushes.White, e.PageBounds.Right - 31, Restante + (LarguraBarra / 2) - 13)
             End If
 
-            e.Graphics.DrawString(My.Resources.NOME.ToUpper, Fonte_Bold, New SolidBrush(Me.Text_Color), e.MarginBounds.Left, e.MarginBounds.Top + 80)
-            Sistema.Functions.DrawStringRightAligned(e.Graphics, My.Resources.DATA_NASCIMENTO.ToUpper, Fonte_Bold, New SolidBrush(Me.Text_Color), e.MarginBounds.Right - 200, e.MarginBounds.Top + 80)
-            Sistema.Functions.DrawStringRightAligned(e.Graphics, My.Resources.CATEGORIA.ToUpper, Fonte_Bold, New SolidBrush(Me.Text_Color), e.MarginBounds.Right, e.MarginBounds.Top + 80)
+            e.Graphics.DrawString(My.Resources.Strings.NOME.ToUpper, Fonte_Bold, New SolidBrush(Me.Text_Color), e.MarginBounds.Left, e.MarginBounds.Top + 80)
+            Sistema.Functions.DrawStringRightAligned(e.Graphics, My.Resources.Strings.DATA_NASCIMENTO.ToUpper, Fonte_Bold, New SolidBrush(Me.Text_Color), e.MarginBounds.Right - 200, e.MarginBounds.Top + 80)
+            Sistema.Functions.DrawStringRightAligned(e.Graphics, My.Resources.Strings.CATEGORIA.ToUpper, Fonte_Bold, New SolidBrush(Me.Text_Color), e.MarginBounds.Right, e.MarginBounds.Top + 80)
             e.Graphics.DrawLine(Pens.Black, e.MarginBounds.Left, e.MarginBounds.Top + 97, e.MarginBounds.Right, e.MarginBounds.Top + 97)
             Fase = eFase.CONTATO
         End Sub
@@ -268,9 +268,9 @@ Public MustInherit Class Relatorios
                 ' A missing birth date leaves its column blank; a missing category prints
                 ' SEM_CATEGORIA.
                 If .Rows(Me.RegistroAtual).Item("DataNascimento") IsNot DBNull.Value Then
-                    Sistema.Functions.DrawStringRightAligned(e.Graphics, Format(.Rows(Me.RegistroAtual).Item("DataNascimento"), My.Resources.DATE_FORMAT), Fonte_Bold, Brushes.Black, e.MarginBounds.Right - 200, Y)
+                    Sistema.Functions.DrawStringRightAligned(e.Graphics, Format(.Rows(Me.RegistroAtual).Item("DataNascimento"), My.Resources.Strings.DATE_FORMAT), Fonte_Bold, Brushes.Black, e.MarginBounds.Right - 200, Y)
                 End If
-                Sistema.Functions.DrawStringRightAligned(e.Graphics, IIf(.Rows(Me.RegistroAtual).Item("Descricao") Is DBNull.Value, My.Resources.SEM_CATEGORIA, .Rows(Me.RegistroAtual).Item("Descricao")), Fonte_Bold, Brushes.Black, e.MarginBounds.Right, Y)
+                Sistema.Functions.DrawStringRightAligned(e.Graphics, IIf(.Rows(Me.RegistroAtual).Item("Descricao") Is DBNull.Value, My.Resources.Strings.SEM_CATEGORIA, .Rows(Me.RegistroAtual).Item("Descricao")), Fonte_Bold, Brushes.Black, e.MarginBounds.Right, Y)
                 Y = Y + 20
             End With
 
@@ -301,14 +301,14 @@ Public MustInherit Class Relatorios
                     e.Graphics.FillRectangle(New SolidBrush(Me.Background_Color), New Rectangle(e.MarginBounds.Left, Y - 2, e.MarginBounds.Width, 20))
                     ' The CNPJCPF and IERG flags choose between the literal labels and the generic
                     ' labels from resources.
-                    e.Graphics.DrawString(IIf(Me.CNPJCPF, "CNPJ/CPF: ", My.Resources.CNPJCPF_GERAL & ": ") & .Rows(Me.RegistroAtual).Item("CNPJCPF"), Me.Fonte_Italic, Brushes.Black, New RectangleF(e.MarginBounds.Left, Y, 300, 15))
+                    e.Graphics.DrawString(IIf(Me.CNPJCPF, "CNPJ/CPF: ", My.Resources.Strings.CNPJCPF_GERAL & ": ") & .Rows(Me.RegistroAtual).Item("CNPJCPF"), Me.Fonte_Italic, Brushes.Black, New RectangleF(e.MarginBounds.Left, Y, 300, 15))
                     ' IE/RG goes in a second column 310 from the left only when CNPJ/CPF has a
                     ' value.
                     If .Rows(Me.RegistroAtual).Item("CNPJCPF") <> String.Empty Then
 
-                        e.Graphics.DrawString(IIf(Me.IERG, "IE/RG: ", My.Resources.IERG_GERAL & ": ") & .Rows(Me.RegistroAtual).Item("IERG"), Me.Fonte_Italic, Brushes.Black, New RectangleF(e.MarginBounds.Left + 310, Y, 250, 15))
+                        e.Graphics.DrawString(IIf(Me.IERG, "IE/RG: ", My.Resources.Strings.IERG_GERAL & ": ") & .Rows(Me.RegistroAtual).Item("IERG"), Me.Fonte_Italic, Brushes.Black, New RectangleF(e.MarginBounds.Left + 310, Y, 250, 15))
                     Else
-                        e.Graphics.DrawString(IIf(Me.IERG, "IE/RG: ", My.Resources.IERG_GERAL & ": ") & .Rows(Me.RegistroAtual).Item("IERG"), Me.Fonte_Italic, Brushes.Black, New RectangleF(e.MarginBounds.Left, Y, 300, 15))
+                        e.Graphics.DrawString(IIf(Me.IERG, "IE/RG: ", My.Resources.Strings.IERG_GERAL & ": ") & .Rows(Me.RegistroAtual).Item("IERG"), Me.Fonte_Italic, Brushes.Black, New RectangleF(e.MarginBounds.Left, Y, 300, 15))
                     End If
                     Sistema.Functions.DrawStringRightAligned(e.Graphics, .Rows(Me.RegistroAtual).Item("CEP"), Me.Fonte_Italic, Brushes.Black, e.MarginBounds.Right, Y)
                     Y = Y + 20
@@ -345,7 +345,7 @@ Public MustInherit Class Relatorios
                         If Me.LinhaAtual = 0 Then
                             e.Graphics.DrawLine(Pens.Gray, e.MarginBounds.Left, Y, e.MarginBounds.Right, Y)
                             Y = Y + 2
-                            e.Graphics.DrawString(My.Resources.OBSERVACOES.ToUpper, Me.Fonte_Obs, Brushes.Black, e.MarginBounds.Left, Y)
+                            e.Graphics.DrawString(My.Resources.Strings.OBSERVACOES.ToUpper, Me.Fonte_Obs, Brushes.Black, e.MarginBounds.Left, Y)
                             Y = Y + 18
                             ' Lines is kept in a field because the remaining lines may be drawn on
                             ' a later call.
@@ -568,9 +568,9 @@ Public MustInherit Class Relatorios
 
         Private Sub Imprimir_Cabecalho(ByRef e As PrintPageEventArgs)
             e.Graphics.DrawImageUnscaled(My.Resources.Logo_Impressao, e.MarginBounds.Left, e.MarginBounds.Top)
-            e.Graphics.DrawString(My.Resources.RELATORIO_CONTATOS, Fonte_Titulo, Brushes.Navy, e.MarginBounds.Left + 70, e.MarginBounds.Top + 7)
+            e.Graphics.DrawString(My.Resources.Strings.RELATORIO_CONTATOS, Fonte_Titulo, Brushes.Navy, e.MarginBounds.Left + 70, e.MarginBounds.Top + 7)
             e.Graphics.DrawString("AlreTia PRO 2014.3.2", Fonte_Cabecalho, Brushes.Black, e.MarginBounds.Left + 70, e.MarginBounds.Top + 32)
-            Sistema.Functions.DrawStringRightAligned(e.Graphics, My.Resources.PAGINA & " " & Format(Me.Pagina, "00"), Fonte_Cabecalho, Brushes.Black, e.MarginBounds.Right, e.MarginBounds.Top + 8)
+            Sistema.Functions.DrawStringRightAligned(e.Graphics, My.Resources.Strings.PAGINA & " " & Format(Me.Pagina, "00"), Fonte_Cabecalho, Brushes.Black, e.MarginBounds.Right, e.MarginBounds.Top + 8)
             Sistema.Functions.DrawStringRightAligned(e.Graphics, FormatDateTime(Date.Now, DateFormat.ShortDate) & " " & FormatDateTime(Date.Now, DateFormat.LongTime), Fonte_Cabecalho, Brushes.Black, e.MarginBounds.Right, e.MarginBounds.Top + 32)
         End Sub
 
@@ -593,10 +593,10 @@ Public MustInherit Class Relatorios
 
                 Dim Cor As Categoria.eCor
 
-                ' Category 0 draws its tab with Sem_Cor; other categories take their color from
+                ' Category 0 draws its tab with NENHUMA; other categories take their color from
                 ' the Cor column.
                 If .Rows(Me.RegistroAtual).Item("Categoria") = 0 Then
-                    Cor = Categoria.eCor.Sem_Cor
+                    Cor = Categoria.eCor.NENHUMA
                 Else
                     Cor = CType(.Rows(Me.RegistroAtual).Item("Cor"), Categoria.eCor)
                 End If
@@ -613,8 +613,8 @@ Public MustInherit Class Relatorios
         ''' </summary>
         Private Sub Imprimir_Categoria(ByVal e As PrintPageEventArgs)
             With Me.DataSet.Tables(0)
-                If Me.CategoriaAtual <> IIf(.Rows(Me.RegistroAtual).Item("Descricao") Is DBNull.Value, My.Resources.SEM_CATEGORIA, .Rows(Me.RegistroAtual).Item("Descricao")) Then
-                    Me.CategoriaAtual = IIf(.Rows(Me.RegistroAtual).Item("Descricao") Is DBNull.Value, My.Resources.SEM_CATEGORIA, .Rows(Me.RegistroAtual).Item("Descricao"))
+                If Me.CategoriaAtual <> IIf(.Rows(Me.RegistroAtual).Item("Descricao") Is DBNull.Value, My.Resources.Strings.SEM_CATEGORIA, .Rows(Me.RegistroAtual).Item("Descricao")) Then
+                    Me.CategoriaAtual = IIf(.Rows(Me.RegistroAtual).Item("Descricao") Is DBNull.Value, My.Resources.Strings.SEM_CATEGORIA, .Rows(Me.RegistroAtual).Item("Descricao"))
                     ' Position starts at 0 in BeginPrint, so the first category takes slot 1.
                     Me.Position = Me.Position + 1
                     If Me.Position > Relatorios.ByCategorias.POSITION_MAX Then Me.Position = 1
@@ -625,8 +625,8 @@ Public MustInherit Class Relatorios
                 End If
             End With
             Me.Imprimir_Borda(e)
-            e.Graphics.DrawString(My.Resources.NOME.ToUpper, Fonte_Bold, New SolidBrush(Me.Text_Color), e.MarginBounds.Left, Y)
-            Sistema.Functions.DrawStringRightAligned(e.Graphics, My.Resources.DATA_NASCIMENTO.ToUpper, Fonte_Bold, New SolidBrush(Me.Text_Color), e.MarginBounds.Right, Y)
+            e.Graphics.DrawString(My.Resources.Strings.NOME.ToUpper, Fonte_Bold, New SolidBrush(Me.Text_Color), e.MarginBounds.Left, Y)
+            Sistema.Functions.DrawStringRightAligned(e.Graphics, My.Resources.Strings.DATA_NASCIMENTO.ToUpper, Fonte_Bold, New SolidBrush(Me.Text_Color), e.MarginBounds.Right, Y)
             Y = Y + 18
             e.Graphics.DrawLine(Pens.Black, e.MarginBounds.Left, Y, e.MarginBounds.Right, Y)
             Y = Y + 2
@@ -649,7 +649,7 @@ Public MustInherit Class Relatorios
 
                 e.Graphics.DrawString(.Rows(Me.RegistroAtual).Item("Contatos.Nome"), Me.Fonte_Bold, Brushes.Black, New RectangleF(e.MarginBounds.Left, Y, e.MarginBounds.Width - 270, 15))
                 If .Rows(Me.RegistroAtual).Item("DataNascimento") IsNot DBNull.Value Then
-                    Sistema.Functions.DrawStringRightAligned(e.Graphics, Format(.Rows(Me.RegistroAtual).Item("DataNascimento"), My.Resources.DATE_FORMAT), Fonte_Bold, Brushes.Black, e.MarginBounds.Right, Y)
+                    Sistema.Functions.DrawStringRightAligned(e.Graphics, Format(.Rows(Me.RegistroAtual).Item("DataNascimento"), My.Resources.Strings.DATE_FORMAT), Fonte_Bold, Brushes.Black, e.MarginBounds.Right, Y)
                 End If
 
                 Y = Y + 20
@@ -675,12 +675,12 @@ Public MustInherit Class Relatorios
 
                 If .Rows(Me.RegistroAtual).Item("CNPJCPF") <> String.Empty Or .Rows(Me.RegistroAtual).Item("IERG") <> String.Empty Then
                     e.Graphics.FillRectangle(New SolidBrush(Me.Background_Color), New Rectangle(e.MarginBounds.Left, Y - 2, e.MarginBounds.Width, 20))
-                    e.Graphics.DrawString(IIf(Me.CNPJCPF, "CNPJ/CPF: ", My.Resources.CNPJCPF_GERAL & ": ") & .Rows(Me.RegistroAtual).Item("CNPJCPF"), Me.Fonte_Italic, Brushes.Black, New RectangleF(e.MarginBounds.Left, Y, 300, 15))
+                    e.Graphics.DrawString(IIf(Me.CNPJCPF, "CNPJ/CPF: ", My.Resources.Strings.CNPJCPF_GERAL & ": ") & .Rows(Me.RegistroAtual).Item("CNPJCPF"), Me.Fonte_Italic, Brushes.Black, New RectangleF(e.MarginBounds.Left, Y, 300, 15))
                     If .Rows(Me.RegistroAtual).Item("CNPJCPF") <> String.Empty Then
 
-                        e.Graphics.DrawString(IIf(Me.IERG, "IE/RG: ", My.Resources.IERG_GERAL & ": ") & .Rows(Me.RegistroAtual).Item("IERG"), Me.Fonte_Italic, Brushes.Black, New RectangleF(e.MarginBounds.Left + 310, Y, 250, 15))
+                        e.Graphics.DrawString(IIf(Me.IERG, "IE/RG: ", My.Resources.Strings.IERG_GERAL & ": ") & .Rows(Me.RegistroAtual).Item("IERG"), Me.Fonte_Italic, Brushes.Black, New RectangleF(e.MarginBounds.Left + 310, Y, 250, 15))
                     Else
-                        e.Graphics.DrawString(IIf(Me.IERG, "IE/RG: ", My.Resources.IERG_GERAL & ": ") & .Rows(Me.RegistroAtual).Item("IERG"), Me.Fonte_Italic, Brushes.Black, New RectangleF(e.MarginBounds.Left, Y, 300, 15))
+                        e.Graphics.DrawString(IIf(Me.IERG, "IE/RG: ", My.Resources.Strings.IERG_GERAL & ": ") & .Rows(Me.RegistroAtual).Item("IERG"), Me.Fonte_Italic, Brushes.Black, New RectangleF(e.MarginBounds.Left, Y, 300, 15))
                     End If
                     Sistema.Functions.DrawStringRightAligned(e.Graphics, .Rows(Me.RegistroAtual).Item("CEP"), Me.Fonte_Italic, Brushes.Black, e.MarginBounds.Right, Y)
                     Y = Y + 20
@@ -711,7 +711,7 @@ Public MustInherit Class Relatorios
                         If Me.LinhaAtual = 0 Then
                             e.Graphics.DrawLine(Pens.Gray, e.MarginBounds.Left, Y, e.MarginBounds.Right, Y)
                             Y = Y + 2
-                            e.Graphics.DrawString(My.Resources.OBSERVACOES.ToUpper, Me.Fonte_Obs, Brushes.Black, e.MarginBounds.Left, Y)
+                            e.Graphics.DrawString(My.Resources.Strings.OBSERVACOES.ToUpper, Me.Fonte_Obs, Brushes.Black, e.MarginBounds.Left, Y)
                             Y = Y + 18
                             Me.Lines = Dividir_Linhas(e)
                         End If
@@ -740,7 +740,7 @@ Public MustInherit Class Relatorios
                 While Me.RegistroAtual < .Rows.Count
                     ' Group key: Descricao, with null treated as SEM_CATEGORIA as in
                     ' Imprimir_Categoria.
-                    If (IIf(.Rows(Me.RegistroAtual).Item("Descricao") Is DBNull.Value, My.Resources.SEM_CATEGORIA, .Rows(Me.RegistroAtual).Item("Descricao"))) <> Me.CategoriaAtual Then Exit While
+                    If (IIf(.Rows(Me.RegistroAtual).Item("Descricao") Is DBNull.Value, My.Resources.Strings.SEM_CATEGORIA, .Rows(Me.RegistroAtual).Item("Descricao"))) <> Me.CategoriaAtual Then Exit While
 
                     If .Rows(Me.RegistroAtual).Item("Contatos.Codigo") <> Me.ContatoAtual Then Exit While
 
@@ -778,7 +778,7 @@ Public MustInherit Class Relatorios
                 End While
                 If Me.RegistroAtual < .Rows.Count Then
                     ' A new category always starts a new page.
-                    If (IIf(.Rows(Me.RegistroAtual).Item("Descricao") Is DBNull.Value, My.Resources.SEM_CATEGORIA, .Rows(Me.RegistroAtual).Item("Descricao"))) = Me.CategoriaAtual Then
+                    If (IIf(.Rows(Me.RegistroAtual).Item("Descricao") Is DBNull.Value, My.Resources.Strings.SEM_CATEGORIA, .Rows(Me.RegistroAtual).Item("Descricao"))) = Me.CategoriaAtual Then
                         Y = Y + 20
                         Me.Fase = eFase.CONTATO
                     Else
@@ -888,9 +888,9 @@ Public MustInherit Class Relatorios
 
         Private Sub Imprimir_Cabecalho(ByRef e As PrintPageEventArgs)
             e.Graphics.DrawImageUnscaled(My.Resources.Logo_Impressao, e.MarginBounds.Left, e.MarginBounds.Top)
-            e.Graphics.DrawString(My.Resources.RELATORIO_ANIVERSARIANTES, Fonte_Titulo, Brushes.Navy, e.MarginBounds.Left + 70, e.MarginBounds.Top + 7)
+            e.Graphics.DrawString(My.Resources.Strings.RELATORIO_ANIVERSARIANTES, Fonte_Titulo, Brushes.Navy, e.MarginBounds.Left + 70, e.MarginBounds.Top + 7)
             e.Graphics.DrawString("AlreTia PRO 2014.3.2", Fonte_Cabecalho, Brushes.Black, e.MarginBounds.Left + 70, e.MarginBounds.Top + 32)
-            Sistema.Functions.DrawStringRightAligned(e.Graphics, My.Resources.PAGINA & " " & Format(Me.Pagina, "00"), Fonte_Cabecalho, Brushes.Black, e.MarginBounds.Right, e.MarginBounds.Top + 8)
+            Sistema.Functions.DrawStringRightAligned(e.Graphics, My.Resources.Strings.PAGINA & " " & Format(Me.Pagina, "00"), Fonte_Cabecalho, Brushes.Black, e.MarginBounds.Right, e.MarginBounds.Top + 8)
             Sistema.Functions.DrawStringRightAligned(e.Graphics, FormatDateTime(Date.Now, DateFormat.ShortDate) & " " & FormatDateTime(Date.Now, DateFormat.LongTime), Fonte_Cabecalho, Brushes.Black, e.MarginBounds.Right, e.MarginBounds.Top + 32)
         End Sub
 
@@ -930,9 +930,9 @@ Public MustInherit Class Relatorios
                     Y = Y + 2
                 End If
             End With
-            e.Graphics.DrawString(My.Resources.NOME.ToUpper, Fonte_Bold, New SolidBrush(Me.Text_Color), e.MarginBounds.Left, Y)
-            Sistema.Functions.DrawStringRightAligned(e.Graphics, My.Resources.DATA_NASCIMENTO.ToUpper, Fonte_Bold, New SolidBrush(Me.Text_Color), e.MarginBounds.Right - 200, Y)
-            Sistema.Functions.DrawStringRightAligned(e.Graphics, My.Resources.CATEGORIA.ToUpper, Fonte_Bold, New SolidBrush(Me.Text_Color), e.MarginBounds.Right, Y)
+            e.Graphics.DrawString(My.Resources.Strings.NOME.ToUpper, Fonte_Bold, New SolidBrush(Me.Text_Color), e.MarginBounds.Left, Y)
+            Sistema.Functions.DrawStringRightAligned(e.Graphics, My.Resources.Strings.DATA_NASCIMENTO.ToUpper, Fonte_Bold, New SolidBrush(Me.Text_Color), e.MarginBounds.Right - 200, Y)
+            Sistema.Functions.DrawStringRightAligned(e.Graphics, My.Resources.Strings.CATEGORIA.ToUpper, Fonte_Bold, New SolidBrush(Me.Text_Color), e.MarginBounds.Right, Y)
             Y = Y + 18
             e.Graphics.DrawLine(Pens.Black, e.MarginBounds.Left, Y, e.MarginBounds.Right, Y)
             Y = Y + 2
@@ -951,8 +951,8 @@ Public MustInherit Class Relatorios
                 Me.Background = True
 
                 e.Graphics.DrawString(.Rows(Me.RegistroAtual).Item("Contatos.Nome"), Me.Fonte_Bold, Brushes.Black, New RectangleF(e.MarginBounds.Left, Y, e.MarginBounds.Width - 270, 15))
-                Sistema.Functions.DrawStringRightAligned(e.Graphics, Format(.Rows(Me.RegistroAtual).Item("DataNascimento"), My.Resources.DATE_FORMAT), Fonte_Bold, Brushes.Black, e.MarginBounds.Right - 200, Y)
-                Sistema.Functions.DrawStringRightAligned(e.Graphics, IIf(.Rows(Me.RegistroAtual).Item("Descricao") Is DBNull.Value, My.Resources.SEM_CATEGORIA, .Rows(Me.RegistroAtual).Item("Descricao")), Fonte_Bold, Brushes.Black, e.MarginBounds.Right, Y)
+                Sistema.Functions.DrawStringRightAligned(e.Graphics, Format(.Rows(Me.RegistroAtual).Item("DataNascimento"), My.Resources.Strings.DATE_FORMAT), Fonte_Bold, Brushes.Black, e.MarginBounds.Right - 200, Y)
+                Sistema.Functions.DrawStringRightAligned(e.Graphics, IIf(.Rows(Me.RegistroAtual).Item("Descricao") Is DBNull.Value, My.Resources.Strings.SEM_CATEGORIA, .Rows(Me.RegistroAtual).Item("Descricao")), Fonte_Bold, Brushes.Black, e.MarginBounds.Right, Y)
                 Y = Y + 20
             End With
 
@@ -974,12 +974,12 @@ Public MustInherit Class Relatorios
 
                 If .Rows(Me.RegistroAtual).Item("CNPJCPF") <> String.Empty Or .Rows(Me.RegistroAtual).Item("IERG") <> String.Empty Then
                     e.Graphics.FillRectangle(New SolidBrush(Me.Background_Color), New Rectangle(e.MarginBounds.Left, Y - 2, e.MarginBounds.Width, 20))
-                    e.Graphics.DrawString(IIf(Me.CNPJCPF, "CNPJ/CPF: ", My.Resources.CNPJCPF_GERAL & ": ") & .Rows(Me.RegistroAtual).Item("CNPJCPF"), Me.Fonte_Italic, Brushes.Black, New RectangleF(e.MarginBounds.Left, Y, 300, 15))
+                    e.Graphics.DrawString(IIf(Me.CNPJCPF, "CNPJ/CPF: ", My.Resources.Strings.CNPJCPF_GERAL & ": ") & .Rows(Me.RegistroAtual).Item("CNPJCPF"), Me.Fonte_Italic, Brushes.Black, New RectangleF(e.MarginBounds.Left, Y, 300, 15))
                     If .Rows(Me.RegistroAtual).Item("CNPJCPF") <> String.Empty Then
 
-                        e.Graphics.DrawString(IIf(Me.IERG, "IE/RG: ", My.Resources.IERG_GERAL & ": ") & .Rows(Me.RegistroAtual).Item("IERG"), Me.Fonte_Italic, Brushes.Black, New RectangleF(e.MarginBounds.Left + 310, Y, 250, 15))
+                        e.Graphics.DrawString(IIf(Me.IERG, "IE/RG: ", My.Resources.Strings.IERG_GERAL & ": ") & .Rows(Me.RegistroAtual).Item("IERG"), Me.Fonte_Italic, Brushes.Black, New RectangleF(e.MarginBounds.Left + 310, Y, 250, 15))
                     Else
-                        e.Graphics.DrawString(IIf(Me.IERG, "IE/RG: ", My.Resources.IERG_GERAL & ": ") & .Rows(Me.RegistroAtual).Item("IERG"), Me.Fonte_Italic, Brushes.Black, New RectangleF(e.MarginBounds.Left, Y, 300, 15))
+                        e.Graphics.DrawString(IIf(Me.IERG, "IE/RG: ", My.Resources.Strings.IERG_GERAL & ": ") & .Rows(Me.RegistroAtual).Item("IERG"), Me.Fonte_Italic, Brushes.Black, New RectangleF(e.MarginBounds.Left, Y, 300, 15))
                     End If
                     Sistema.Functions.DrawStringRightAligned(e.Graphics, .Rows(Me.RegistroAtual).Item("CEP"), Me.Fonte_Italic, Brushes.Black, e.MarginBounds.Right, Y)
                     Y = Y + 20
@@ -1008,7 +1008,7 @@ Public MustInherit Class Relatorios
                         If Me.LinhaAtual = 0 Then
                             e.Graphics.DrawLine(Pens.Gray, e.MarginBounds.Left, Y, e.MarginBounds.Right, Y)
                             Y = Y + 2
-                            e.Graphics.DrawString(My.Resources.OBSERVACOES.ToUpper, Me.Fonte_Obs, Brushes.Black, e.MarginBounds.Left, Y)
+                            e.Graphics.DrawString(My.Resources.Strings.OBSERVACOES.ToUpper, Me.Fonte_Obs, Brushes.Black, e.MarginBounds.Left, Y)
                             Y = Y + 18
                             Me.Lines = Dividir_Linhas(e)
                         End If
@@ -1175,13 +1175,13 @@ Public MustInherit Class Relatorios
         ''' </summary>
         Private Sub Imprimir_Cabecalho(ByRef e As PrintPageEventArgs)
             e.Graphics.DrawImageUnscaled(My.Resources.Logo_Impressao, e.MarginBounds.Left, e.MarginBounds.Top)
-            e.Graphics.DrawString(My.Resources.RELATORIO_CONTATOS, Fonte_Titulo, Brushes.Navy, e.MarginBounds.Left + 70, e.MarginBounds.Top + 7)
+            e.Graphics.DrawString(My.Resources.Strings.RELATORIO_CONTATOS, Fonte_Titulo, Brushes.Navy, e.MarginBounds.Left + 70, e.MarginBounds.Top + 7)
             e.Graphics.DrawString("AlreTia PRO 2014.3.2", Fonte_Cabecalho, Brushes.Black, e.MarginBounds.Left + 70, e.MarginBounds.Top + 32)
-            Sistema.Functions.DrawStringRightAligned(e.Graphics, My.Resources.PAGINA & " " & Format(Me.Pagina, "00"), Fonte_Cabecalho, Brushes.Black, e.MarginBounds.Right, e.MarginBounds.Top + 8)
+            Sistema.Functions.DrawStringRightAligned(e.Graphics, My.Resources.Strings.PAGINA & " " & Format(Me.Pagina, "00"), Fonte_Cabecalho, Brushes.Black, e.MarginBounds.Right, e.MarginBounds.Top + 8)
             Sistema.Functions.DrawStringRightAligned(e.Graphics, FormatDateTime(Date.Now, DateFormat.ShortDate) & " " & FormatDateTime(Date.Now, DateFormat.LongTime), Fonte_Cabecalho, Brushes.Black, e.MarginBounds.Right, e.MarginBounds.Top + 32)
-            e.Graphics.DrawString(My.Resources.NOME.ToUpper, Fonte_Bold, New SolidBrush(Me.Text_Color), e.MarginBounds.Left, e.MarginBounds.Top + 80)
-            Sistema.Functions.DrawStringRightAligned(e.Graphics, My.Resources.DATA_NASCIMENTO.ToUpper, Fonte_Bold, New SolidBrush(Me.Text_Color), e.MarginBounds.Right - 200, e.MarginBounds.Top + 80)
-            Sistema.Functions.DrawStringRightAligned(e.Graphics, My.Resources.CATEGORIA.ToUpper, Fonte_Bold, New SolidBrush(Me.Text_Color), e.MarginBounds.Right, e.MarginBounds.Top + 80)
+            e.Graphics.DrawString(My.Resources.Strings.NOME.ToUpper, Fonte_Bold, New SolidBrush(Me.Text_Color), e.MarginBounds.Left, e.MarginBounds.Top + 80)
+            Sistema.Functions.DrawStringRightAligned(e.Graphics, My.Resources.Strings.DATA_NASCIMENTO.ToUpper, Fonte_Bold, New SolidBrush(Me.Text_Color), e.MarginBounds.Right - 200, e.MarginBounds.Top + 80)
+            Sistema.Functions.DrawStringRightAligned(e.Graphics, My.Resources.Strings.CATEGORIA.ToUpper, Fonte_Bold, New SolidBrush(Me.Text_Color), e.MarginBounds.Right, e.MarginBounds.Top + 80)
             e.Graphics.DrawLine(Pens.Black, e.MarginBounds.Left, e.MarginBounds.Top + 97, e.MarginBounds.Right, e.MarginBounds.Top + 97)
         End Sub
 
@@ -1198,9 +1198,9 @@ Public MustInherit Class Relatorios
 
                 e.Graphics.DrawString(.Rows(Me.RegistroAtual).Item("Contatos.Nome"), Me.Fonte_Bold, Brushes.Black, New RectangleF(e.MarginBounds.Left, Y, e.MarginBounds.Width - 270, 15))
                 If .Rows(Me.RegistroAtual).Item("DataNascimento") IsNot DBNull.Value Then
-                    Sistema.Functions.DrawStringRightAligned(e.Graphics, Format(.Rows(Me.RegistroAtual).Item("DataNascimento"), My.Resources.DATE_FORMAT), Fonte_Bold, Brushes.Black, e.MarginBounds.Right - 200, Y)
+                    Sistema.Functions.DrawStringRightAligned(e.Graphics, Format(.Rows(Me.RegistroAtual).Item("DataNascimento"), My.Resources.Strings.DATE_FORMAT), Fonte_Bold, Brushes.Black, e.MarginBounds.Right - 200, Y)
                 End If
-                Sistema.Functions.DrawStringRightAligned(e.Graphics, IIf(.Rows(Me.RegistroAtual).Item("Descricao") Is DBNull.Value, My.Resources.SEM_CATEGORIA, .Rows(Me.RegistroAtual).Item("Descricao")), Fonte_Bold, Brushes.Black, e.MarginBounds.Right, Y)
+                Sistema.Functions.DrawStringRightAligned(e.Graphics, IIf(.Rows(Me.RegistroAtual).Item("Descricao") Is DBNull.Value, My.Resources.Strings.SEM_CATEGORIA, .Rows(Me.RegistroAtual).Item("Descricao")), Fonte_Bold, Brushes.Black, e.MarginBounds.Right, Y)
                 Y = Y + 20
             End With
 
@@ -1222,12 +1222,12 @@ Public MustInherit Class Relatorios
 
                 If .Rows(Me.RegistroAtual).Item("CNPJCPF") <> String.Empty Or .Rows(Me.RegistroAtual).Item("IERG") <> String.Empty Then
                     e.Graphics.FillRectangle(New SolidBrush(Me.Background_Color), New Rectangle(e.MarginBounds.Left, Y - 2, e.MarginBounds.Width, 20))
-                    e.Graphics.DrawString(IIf(Me.CNPJCPF, "CNPJ/CPF: ", My.Resources.CNPJCPF_GERAL & ": ") & .Rows(Me.RegistroAtual).Item("CNPJCPF"), Me.Fonte_Italic, Brushes.Black, New RectangleF(e.MarginBounds.Left, Y, 300, 15))
+                    e.Graphics.DrawString(IIf(Me.CNPJCPF, "CNPJ/CPF: ", My.Resources.Strings.CNPJCPF_GERAL & ": ") & .Rows(Me.RegistroAtual).Item("CNPJCPF"), Me.Fonte_Italic, Brushes.Black, New RectangleF(e.MarginBounds.Left, Y, 300, 15))
                     If .Rows(Me.RegistroAtual).Item("CNPJCPF") <> String.Empty Then
 
-                        e.Graphics.DrawString(IIf(Me.IERG, "IE/RG: ", My.Resources.IERG_GERAL & ": ") & .Rows(Me.RegistroAtual).Item("IERG"), Me.Fonte_Italic, Brushes.Black, New RectangleF(e.MarginBounds.Left + 310, Y, 250, 15))
+                        e.Graphics.DrawString(IIf(Me.IERG, "IE/RG: ", My.Resources.Strings.IERG_GERAL & ": ") & .Rows(Me.RegistroAtual).Item("IERG"), Me.Fonte_Italic, Brushes.Black, New RectangleF(e.MarginBounds.Left + 310, Y, 250, 15))
                     Else
-                        e.Graphics.DrawString(IIf(Me.IERG, "IE/RG: ", My.Resources.IERG_GERAL & ": ") & .Rows(Me.RegistroAtual).Item("IERG"), Me.Fonte_Italic, Brushes.Black, New RectangleF(e.MarginBounds.Left, Y, 300, 15))
+                        e.Graphics.DrawString(IIf(Me.IERG, "IE/RG: ", My.Resources.Strings.IERG_GERAL & ": ") & .Rows(Me.RegistroAtual).Item("IERG"), Me.Fonte_Italic, Brushes.Black, New RectangleF(e.MarginBounds.Left, Y, 300, 15))
                     End If
                     Sistema.Functions.DrawStringRightAligned(e.Graphics, .Rows(Me.RegistroAtual).Item("CEP"), Me.Fonte_Italic, Brushes.Black, e.MarginBounds.Right, Y)
                     Y = Y + 20
@@ -1386,15 +1386,15 @@ Public MustInherit Class Relatorios
 
         Private Sub Imprimir_Cabecalho(ByRef e As PrintPageEventArgs)
             e.Graphics.DrawImageUnscaled(My.Resources.Logo_Impressao, e.MarginBounds.Left, e.MarginBounds.Top)
-            e.Graphics.DrawString(My.Resources.RELATORIO_CATEGORIAS, Fonte_Titulo, Brushes.Navy, e.MarginBounds.Left + 70, e.MarginBounds.Top + 7)
+            e.Graphics.DrawString(My.Resources.Strings.RELATORIO_CATEGORIAS, Fonte_Titulo, Brushes.Navy, e.MarginBounds.Left + 70, e.MarginBounds.Top + 7)
             e.Graphics.DrawString("AlreTia PRO 2014.3.2", Fonte_Cabecalho, Brushes.Black, e.MarginBounds.Left + 70, e.MarginBounds.Top + 32)
-            Sistema.Functions.DrawStringRightAligned(e.Graphics, My.Resources.PAGINA & " " & Format(Me.Pagina, "00"), Fonte_Cabecalho, Brushes.Black, e.MarginBounds.Right, e.MarginBounds.Top + 8)
+            Sistema.Functions.DrawStringRightAligned(e.Graphics, My.Resources.Strings.PAGINA & " " & Format(Me.Pagina, "00"), Fonte_Cabecalho, Brushes.Black, e.MarginBounds.Right, e.MarginBounds.Top + 8)
             Sistema.Functions.DrawStringRightAligned(e.Graphics, FormatDateTime(Date.Now, DateFormat.ShortDate) & " " & FormatDateTime(Date.Now, DateFormat.LongTime), Fonte_Cabecalho, Brushes.Black, e.MarginBounds.Right, e.MarginBounds.Top + 32)
-            e.Graphics.DrawString(My.Resources.CODIGO.ToUpper, Fonte_Bold, New SolidBrush(Me.Text_Color), e.MarginBounds.Left, e.MarginBounds.Top + 80)
-            e.Graphics.DrawString(My.Resources.DESCRICAO.ToUpper, Fonte_Bold, New SolidBrush(Me.Text_Color), e.MarginBounds.Left + 80, e.MarginBounds.Top + 80)
-            e.Graphics.DrawString(My.Resources.COR.ToUpper, Fonte_Bold, New SolidBrush(Me.Text_Color), e.MarginBounds.Right - 260, e.MarginBounds.Top + 80)
-            e.Graphics.DrawString(My.Resources.STATUS.ToUpper, Fonte_Bold, New SolidBrush(Me.Text_Color), e.MarginBounds.Right - 160, e.MarginBounds.Top + 80)
-            Sistema.Functions.DrawStringRightAligned(e.Graphics, My.Resources.CONTATOS.ToUpper, Fonte_Bold, New SolidBrush(Me.Text_Color), e.MarginBounds.Right, e.MarginBounds.Top + 80)
+            e.Graphics.DrawString(My.Resources.Strings.CODIGO.ToUpper, Fonte_Bold, New SolidBrush(Me.Text_Color), e.MarginBounds.Left, e.MarginBounds.Top + 80)
+            e.Graphics.DrawString(My.Resources.Strings.DESCRICAO.ToUpper, Fonte_Bold, New SolidBrush(Me.Text_Color), e.MarginBounds.Left + 80, e.MarginBounds.Top + 80)
+            e.Graphics.DrawString(My.Resources.Strings.COR.ToUpper, Fonte_Bold, New SolidBrush(Me.Text_Color), e.MarginBounds.Right - 260, e.MarginBounds.Top + 80)
+            e.Graphics.DrawString(My.Resources.Strings.STATUS.ToUpper, Fonte_Bold, New SolidBrush(Me.Text_Color), e.MarginBounds.Right - 160, e.MarginBounds.Top + 80)
+            Sistema.Functions.DrawStringRightAligned(e.Graphics, My.Resources.Strings.CONTATOS.ToUpper, Fonte_Bold, New SolidBrush(Me.Text_Color), e.MarginBounds.Right, e.MarginBounds.Top + 80)
             e.Graphics.DrawLine(Pens.Black, e.MarginBounds.Left, e.MarginBounds.Top + 98, e.MarginBounds.Right, e.MarginBounds.Top + 98)
             Me.Fase = eFase.CATEGORIA
         End Sub
@@ -1414,8 +1414,8 @@ Public MustInherit Class Relatorios
                 ' active status.
                 If .Rows(Me.RegistroAtual).Item("Codigo") Is DBNull.Value Then
                     Registro.Codigo = 0
-                    Registro.Descricao = My.Resources.SEM_CATEGORIA
-                    Registro.Cor = Categoria.eCor.Sem_Cor
+                    Registro.Descricao = My.Resources.Strings.SEM_CATEGORIA
+                    Registro.Cor = Categoria.eCor.NENHUMA
                     Registro.Status = True
                 Else
                     Registro.Codigo = .Rows(Me.RegistroAtual).Item("Codigo")
@@ -1426,7 +1426,7 @@ Public MustInherit Class Relatorios
                 e.Graphics.DrawString(Registro.Codigo, Me.Fonte_Padrao, Brushes.Black, e.MarginBounds.Left, Y)
                 e.Graphics.DrawString(Registro.Descricao, Me.Fonte_Padrao, Brushes.Black, e.MarginBounds.Left + 80, Y)
                 e.Graphics.DrawString(Sistema.ColorName(Registro.Cor), Me.Fonte_Padrao, Brushes.Black, e.MarginBounds.Right - 260, Y)
-                e.Graphics.DrawString(IIf(Registro.Status, My.Resources.ATIVO, My.Resources.INATIVO), Me.Fonte_Padrao, Brushes.Black, e.MarginBounds.Right - 160, Y)
+                e.Graphics.DrawString(IIf(Registro.Status, My.Resources.Strings.ATIVO, My.Resources.Strings.INATIVO), Me.Fonte_Padrao, Brushes.Black, e.MarginBounds.Right - 160, Y)
                 Sistema.Functions.DrawStringRightAligned(e.Graphics, .Rows(Me.RegistroAtual).Item("Total"), Me.Fonte_Padrao, Brushes.Black, e.MarginBounds.Right, Y)
                 Y = Y + 20
 

@@ -233,6 +233,7 @@ namespace SIC.Objects
         private long _Acessos;
         private bool _Favorito;
         private Categoria _T_Categoria;
+        private System.Drawing.Image _T_Thumbnail;
 
         #endregion
         #region "Construtores"
@@ -583,6 +584,20 @@ namespace SIC.Objects
 			set
 			{
 				_T_Categoria = value;
+			}
+		}
+		
+		public System.Drawing.Image T_Thumbnail
+		{
+			get
+			{
+				System.Drawing.Image Value = default(System.Drawing.Image);
+				Value = _T_Thumbnail;
+				return Value;
+			}
+			set
+			{
+				_T_Thumbnail = value;
 			}
 		}
 		
