@@ -90,7 +90,7 @@ Public Class Categorias
     ''' </summary>
     Public Function Relatorio() As DataSet
         Try
-            _Database.CommandText = "SELECT Categorias.Codigo, Categorias.Descricao, Categorias.Cor, Categorias.Status, COUNT(Contatos.Codigo) AS Total " & _
+            _Database.CommandText = "SELECT Categorias.Codigo AS Codigo, Categorias.Descricao, Categorias.Cor, Categorias.Status, COUNT(Contatos.Codigo) AS Total " & _
                                     "FROM Categorias LEFT JOIN Contatos ON Contatos.Categoria=Categorias.Codigo " & _
                                     "GROUP BY Categorias.Codigo, Categorias.Descricao, Categorias.Cor, Categorias.Status " & _
                                     "UNION ALL SELECT NULL, NULL, NULL, NULL, COUNT(Codigo) FROM Contatos WHERE Categoria=@PRM1 " & _

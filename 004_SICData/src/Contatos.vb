@@ -607,7 +607,7 @@ Public Class Contatos
     Public Sub UpdateFavorito(ByVal Contato As UInt32, ByVal Favorito As Boolean)
         Try
             _Database.CommandText = "UPDATE Contatos SET Favorito=@PRM1 WHERE Codigo=@PRM2"
-            _Database.Create_Parameter("@PRM1", Favorito, DbType.UInt32)
+            _Database.Create_Parameter("@PRM1", Favorito, DbType.Boolean)
             _Database.Create_Parameter("@PRM2", Contato, DbType.UInt32)
             _Database.ExecuteNonQuery()
         Catch

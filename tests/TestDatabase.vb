@@ -1,0 +1,45 @@
+Imports NUnit.Framework
+Imports Mono.Data.Sqlite
+
+''' <summary>
+''' Gives each test a fresh database made from AlreTia.sql in a temp folder of its own, set as
+''' SIC.Business.Geral.DatabaseInfo.
+''' </summary>
+Public MustInherit Class TestDatabase
+
+    Private Folder As String
+
+    <SetUp>
+    Public Sub CreateDatabase()
+        Folder = IO.Path.Combine(IO.Path.GetTempPath(), "AlreTia.Tests." & Guid.NewGuid.ToString("N"))
+        Dim File As String = IO.Path.Combine(Folder, "AlreTia.mdb")
+
+        IO.Directory.CreateDirectory(Folder)
+        Using Connection As New SqliteConnection("Data Source=" & File)
+            Connection.Open()
+            Using Command As SqliteCommand = Connection.CreateCommand()
+                Command.CommandText = IO.File.ReadAllText(IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "AlreTia.sql"))
+                Command.ExecuteNonQuery()
+            End Using
+        End Using
+        SIC.Business.Geral.DatabaseInfo = New SIC.Objects.Database.OleDBDatabase("Microsoft.JET.OLEDB.4.0", File, "")
+    End Sub
+
+    <TearDown>
+    Public Sub DeleteDatabase()
+        If Not SIC.Business.Geral.AutoCommit Then SIC.Business.Geral.RollBack()
+        IO.Directory.Delete(Folder, True)
+    End Sub
+
+    ''' <summary>
+    ''' A message of SIC.Business's Strings, as the rules put it in their errors.
+    ''' </summary>
+    Protected Shared Function Message(ByVal Name As String) As String
+        Return New Resources.ResourceManager("SIC.Business.Strings", GetType(SIC.Business.Contatos).Assembly).GetString(Name)
+    End Function
+
+    Protected Shared Sub NewCategoria(ByVal Codigo As Integer, ByVal Descricao As String, ByVal Status As Boolean)
+        Call New SIC.Business.Categorias().Insert(New SIC.Objects.Categoria With {.Codigo = Codigo, .Descricao = Descricao, .Cor = SIC.Objects.Categoria.eCor.AZUL, .Status = Status})
+    End Sub
+
+End Class
