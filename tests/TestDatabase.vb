@@ -7,23 +7,38 @@ Imports Mono.Data.Sqlite
 ''' </summary>
 Public MustInherit Class TestDatabase
 
-    Private Folder As String
+    Protected Folder As String
+
+    ''' <summary>
+    ''' The program's empty database, as AlreTia.sql makes it.
+    ''' </summary>
+    Protected Shared ReadOnly Property Schema As String
+        Get
+            Return IO.File.ReadAllText(IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "AlreTia.sql"))
+        End Get
+    End Property
 
     <SetUp>
     Public Sub CreateDatabase()
         Folder = IO.Path.Combine(IO.Path.GetTempPath(), "AlreTia.Tests." & Guid.NewGuid.ToString("N"))
-        Dim File As String = IO.Path.Combine(Folder, "AlreTia.mdb")
-
         IO.Directory.CreateDirectory(Folder)
+        SIC.Business.Geral.DatabaseInfo = New SIC.Objects.Database.OleDBDatabase("Microsoft.JET.OLEDB.4.0", NewFile("AlreTia.mdb", Schema), "")
+    End Sub
+
+    ''' <summary>
+    ''' A SQLite file in the test's folder, made by running Sql.
+    ''' </summary>
+    Protected Function NewFile(ByVal Name As String, ByVal Sql As String) As String
+        Dim File As String = IO.Path.Combine(Folder, Name)
         Using Connection As New SqliteConnection("Data Source=" & File)
             Connection.Open()
             Using Command As SqliteCommand = Connection.CreateCommand()
-                Command.CommandText = IO.File.ReadAllText(IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "AlreTia.sql"))
+                Command.CommandText = Sql
                 Command.ExecuteNonQuery()
             End Using
         End Using
-        SIC.Business.Geral.DatabaseInfo = New SIC.Objects.Database.OleDBDatabase("Microsoft.JET.OLEDB.4.0", File, "")
-    End Sub
+        Return File
+    End Function
 
     <TearDown>
     Public Sub DeleteDatabase()
