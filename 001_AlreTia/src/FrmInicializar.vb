@@ -87,8 +87,8 @@ Public Class FrmInicializar
 
                     If MsgBox(My.Resources.Strings.DB_OLDER, MsgBoxStyle.Question + MsgBoxStyle.YesNo, "AlreTia PRO 2014.3.2") = MsgBoxResult.Yes Then
                         ' The arguments are the language as a number and the database filename,
-                        ' separated by one space.
-                        Dim P As Process = Process.Start(My.Application.Info.DirectoryPath & "\SIC.Updater.exe", CByte(Sistema.CurrentLanguage) & Space(1) & DatabaseInfo.Filename)
+                        ' separated by one space, the filename in quotes.
+                        Dim P As Process = Process.Start(IO.Path.Combine(My.Application.Info.DirectoryPath, "SIC.Updater.exe"), CByte(Sistema.CurrentLanguage) & Space(1) & """" & DatabaseInfo.Filename & """")
                         P.WaitForExit()
 
                         ' Exit code 0 ends the program after the notice. Any other code, or

@@ -153,7 +153,7 @@ Public Class FrmOpcoes
                     Throw
                 Catch ex As DatabaseOlderException
                     If MsgBox(My.Resources.Strings.DB_OLDER, MsgBoxStyle.Question + MsgBoxStyle.YesNo, "AlreTia PRO 2014.3.2") = MsgBoxResult.Yes Then
-                        Dim UPDATER As String = My.Application.Info.DirectoryPath + "\SIC.Updater.exe"
+                        Dim UPDATER As String = IO.Path.Combine(My.Application.Info.DirectoryPath, "SIC.Updater.exe")
 
                         ' Arguments are the language as a byte, a space, then the path in quotes
                         ' so spaces in it survive, e.g. <code> "C:\My Data\agenda.mdb".
