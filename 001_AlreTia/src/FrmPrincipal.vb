@@ -760,10 +760,11 @@ Public Class FrmPrincipal
 
     Private Sub BtnOpcoes_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BtnOpcoes.Click
         ' On OK a new main window replaces this one, so Form_Load reads the changed settings,
-        ' including ViewType.
+        ' including ViewType. It becomes the default instance that FrmImprimir reads.
         If FrmOpcoes.ShowDialog() = Windows.Forms.DialogResult.OK Then
             Me.Hide()
             Dim Form As New FrmPrincipal
+            My.Forms.m_FrmPrincipal = Form
             Form.Show()
             Me.Close()
         End If
