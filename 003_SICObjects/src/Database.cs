@@ -143,7 +143,7 @@ namespace SIC.Objects
 				}
 				else
 				{
-					XTR = new System.Xml.XmlTextReader(new MemoryStream(System.Text.Encoding.ASCII.GetBytes(XML)));
+					XTR = new System.Xml.XmlTextReader(new MemoryStream(System.Text.Encoding.UTF8.GetBytes(XML)));
 				}
 				XTR.XmlResolver = null;
 				XTR.DtdProcessing = System.Xml.DtdProcessing.Ignore;
