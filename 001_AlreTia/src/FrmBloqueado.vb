@@ -161,6 +161,7 @@ Public Class FrmBloqueado
             .State = FrmBloquear.eState.REDEFINIR
             Result = .ShowDialog()
         End With
+        FrmBloquear.Dispose()
 
         ' OK reloads the reminder and e-mail after a change. Ignore unlocks straight to the main
         ' form.
