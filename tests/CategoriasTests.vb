@@ -1,5 +1,7 @@
 Imports NUnit.Framework
 Imports SIC.Objects
+Imports System.ComponentModel
+Imports System.Windows.Forms
 
 ''' <summary>
 ''' Categories, the contacts that follow them, and the backup history.
@@ -19,6 +21,96 @@ Public Class CategoriasTests
     Private Shared Function CategoriaDe(ByVal Contato As UInteger) As Object
         Return New SIC.Business.Contatos().GetByCodigo(Contato).Tables(0).Rows(0)("Categoria")
     End Function
+
+    Private Shared Function Controle(ByVal Form As Form, ByVal Nome As String) As Object
+        Return Form.Controls.Find(Nome, True)(0)
+    End Function
+
+    ''' <summary>
+    ''' Types a code and Enter in FrmCategorias, then a description, and confirms.
+    ''' </summary>
+    Private Shared Sub Gravar(ByVal Form As AlreTia.FrmCategorias, ByVal Codigo As String, ByVal Descricao As String)
+        Controle(Form, "TxtCodigo").Text = Codigo
+        Form.Ler()
+        Controle(Form, "TxtDescricao").Text = Descricao
+        Form.Confirmar()
+    End Sub
+
+    <Test>
+    Public Sub Job_create_search_change_code_deactivate_and_delete_through_FrmCategorias()
+        NewCategoria(7, "Trabalho", True)
+        Dim Contato As UInteger = InsertContato(7)
+        Using Form As New AlreTia.FrmCategorias, Respostas As New Mensagens(DialogResult.Yes)
+            Form.Show()
+            Dim Codigo As Object = Controle(Form, "TxtCodigo")
+            Codigo.Text = ""
+            Form.Proximo_Codigo()
+            Assert.AreEqual("8", Codigo.Text)
+            Controle(Form, "CmbCor").SelectedIndex = 3
+            Gravar(Form, "8", "Amigos")
+            Dim Nova As DataRow = New SIC.Business.Categorias().GetByCodigo(8).Tables(0).Rows(0)
+            Assert.AreEqual({"Amigos", CByte(Categoria.eCor.VERMELHO), True}, {Nova("Descricao"), Nova("Cor"), Nova("Status")})
+
+            Controle(Form, "BtnLocalizar").PerformClick()
+            Controle(Form, "TxtLocalizar").Text = "TRAB"
+            Dim Busca As New DoWorkEventArgs(Nothing)
+            Form.Localizar_DoWork(Nothing, Busca)
+            Form.Localizar_RunWorkerCompleted(Nothing, New RunWorkerCompletedEventArgs(Busca.Result, Nothing, False))
+            Form.Retornar_Item()
+            Assert.AreEqual("Trabalho", Controle(Form, "TxtDescricao").Text)
+            Form.Trocar_Codigo()
+            Codigo.Text = "5"
+            Controle(Form, "RadInativo").Checked = True
+            Form.Confirmar()
+            Assert.AreEqual(5, CategoriaDe(Contato))
+            Assert.AreEqual(False, New SIC.Business.Categorias().GetByCodigo(5).Tables(0).Rows(0)("Status"))
+
+            Codigo.Text = "8"
+            Form.Ler()
+            Form.Excluir()
+            Assert.AreEqual(0, New SIC.Business.Categorias().GetByCodigo(8).Tables(0).Rows.Count)
+            Assert.IsEmpty(Respostas.Textos.Where(Function(Mensagem) Not Mensagem.Contains("Amigos")))
+        End Using
+    End Sub
+
+    <Test>
+    Public Sub Trial_refuses_a_fourth_category_and_still_edits_the_three()
+        NewCategoria(1, "Amigos", True)
+        NewCategoria(2, "Casa", True)
+        NewCategoria(3, "Trabalho", True)
+        Using Form As New AlreTia.FrmCategorias, Respostas As New Mensagens
+            Form.Show()
+            Gravar(Form, "4", "Vizinhos")
+            Assert.AreEqual({Texto("NUMERO_MAX_CATEGORIAS")}, Respostas.Textos)
+            Assert.AreEqual(3, New SIC.Business.Categorias().GetTotalCategorias())
+
+            Form.Cancelar()
+            Gravar(Form, "3", "Escritório")
+            Assert.AreEqual("Escritório", New SIC.Business.Categorias().GetByCodigo(3).Tables(0).Rows(0)("Descricao"))
+        End Using
+    End Sub
+
+    <Test>
+    Public Sub Rule_errors_code_taken_or_invalid_and_description_over_30()
+        NewCategoria(1, "Amigos", True)
+        NewCategoria(2, "Casa", True)
+        Dim Categorias As New SIC.Business.Categorias
+
+        StringAssert.Contains(Message("CODIGO_EXISTENTE"), Assert.Catch(Sub() NewCategoria(1, "Outra", True)).Message)
+        StringAssert.Contains(Message("CODIGO_EXISTENTE"), Assert.Catch(Sub() Categorias.Update(1, New Categoria With {.Codigo = 2, .Descricao = "Amigos"})).Message)
+        StringAssert.Contains(Message("CODIGO_INVALIDO"), Assert.Catch(Sub() NewCategoria(0, "Nenhuma", True)).Message)
+        StringAssert.Contains(Message("NOME_INVALIDO"), Assert.Catch(Sub() NewCategoria(3, New String("x"c, 31), True)).Message)
+        Categorias.Update(1, New Categoria With {.Codigo = 1, .Descricao = New String("x"c, 30), .Status = True})
+        Assert.AreEqual(30, Categorias.GetByCodigo(1).Tables(0).Rows(0)("Descricao").ToString.Length)
+    End Sub
+
+    <Test>
+    Public Sub Rule_error_contact_under_an_inactive_or_missing_category()
+        NewCategoria(2, "Antigos", False)
+
+        StringAssert.Contains(Message("CATEGORIA_INATIVA"), Assert.Catch(Sub() InsertContato(2)).Message)
+        StringAssert.Contains(Message("CATEGORIA_NAO_ENCONTRADA"), Assert.Catch(Sub() InsertContato(9)).Message)
+    End Sub
 
     <Test>
     Public Sub By_status()
