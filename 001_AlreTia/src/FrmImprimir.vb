@@ -213,7 +213,7 @@ Public Class FrmImprimir
                 ' Object.
                 If Not SelectedCategorias.Contains(e.Item.Tag.Codigo) Then SelectedCategorias.Add(New DefaultItem(String.Empty, e.Item.Tag.Codigo), e.Item.Tag.Codigo)
             Else
-                If SelectedCategorias.Contains(e.Item.Tag.Codigo) Then SelectedCategorias.Remove(e.Item.Tag.Codigo)
+                If SelectedCategorias.Contains(e.Item.Tag.Codigo) Then SelectedCategorias.Remove(CStr(e.Item.Tag.Codigo))
             End If
         End If
     End Sub

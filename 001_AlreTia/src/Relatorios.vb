@@ -1396,7 +1396,6 @@ Public MustInherit Class Relatorios
             e.Graphics.DrawString(My.Resources.Strings.STATUS.ToUpper, Fonte_Bold, New SolidBrush(Me.Text_Color), e.MarginBounds.Right - 160, e.MarginBounds.Top + 80)
             Sistema.Functions.DrawStringRightAligned(e.Graphics, My.Resources.Strings.CONTATOS.ToUpper, Fonte_Bold, New SolidBrush(Me.Text_Color), e.MarginBounds.Right, e.MarginBounds.Top + 80)
             e.Graphics.DrawLine(Pens.Black, e.MarginBounds.Left, e.MarginBounds.Top + 98, e.MarginBounds.Right, e.MarginBounds.Top + 98)
-            Me.Fase = eFase.CATEGORIA
         End Sub
 
         Private Sub Imprimir_Categoria(ByVal e As PrintPageEventArgs)

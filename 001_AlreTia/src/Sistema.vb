@@ -69,6 +69,8 @@ Public Module Sistema
     Private _PageSettings As Printing.PageSettings = Nothing
     ''' <summary>
     ''' The report's page, first built from the paper and margins kept in My.Settings.
+    ''' Only the paper's kind is kept, and CUPS lists most papers as Custom (the first of them 0 x 0), so
+    ''' a Custom kind keeps the printer's default paper.
     ''' </summary>
     Public Property PageSettings As Printing.PageSettings
         Get
@@ -76,7 +78,7 @@ Public Module Sistema
                 _PageSettings = New Printing.PageSettings
                 _PageSettings.Margins = New Printing.Margins(My.Settings.Left_Margin, My.Settings.Right_Margin, My.Settings.Top_Margin, My.Settings.Bottom_Margin)
                 For Each Papel As Printing.PaperSize In _PageSettings.PrinterSettings.PaperSizes
-                    If Papel.Kind = My.Settings.Paper Then _PageSettings.PaperSize = Papel : Exit For
+                    If Papel.Kind = My.Settings.Paper AndAlso Papel.Kind <> Printing.PaperKind.Custom Then _PageSettings.PaperSize = Papel : Exit For
                 Next
             End If
             Return _PageSettings
