@@ -330,7 +330,7 @@ Public Class FrmBackup
                         ' A backup is compatible only if row Codigo=1 exists, Nome matches
                         ' ignoring case, and Version_Major equals the fixed value. An empty
                         ' Sistema table leaves Valid_Database False.
-                        If Sistema.Rows(0).Item("Nome").ToString.ToUpper = "AlreTia PRO".ToString.ToUpper And Sistema.Rows(0).Item("Version_Major") = "2014" Then
+                        If Sistema.Rows(0).Item("Nome").ToString.ToUpper = "AlreTia PRO".ToString.ToUpper And Sistema.Rows(0).Item("Version_Major") = "2015" Then
                             '-------------------------------------------------------------
                             'Guarda os dados em variáveis globais
                             '-------------------------------------------------------------
@@ -573,7 +573,7 @@ Public Class FrmBackup
     Private Sub AbrirPastaToolStripMenuItem_Click(sender As System.Object, e As System.EventArgs) Handles AbrirPastaToolStripMenuItem.Click
 
         If (Me.LstBackups.SelectedItems.Count > 0) Then
-            If (Me.LstBackups.SelectedItems(0).SubItems(1).Tag = Objects.Backup.eTipo.CRIACAO) Then
+            If (Me.LstBackups.SelectedItems(0).SubItems(2).Tag = Objects.Backup.eTipo.CRIACAO) Then
                 Try
                     Dim Dir As String = Nothing
                     Dir = IO.Path.GetDirectoryName(Me.LstBackups.SelectedItems(0).SubItems(3).Text)
