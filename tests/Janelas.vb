@@ -40,4 +40,19 @@ Module Janelas
         Relogio.Start()
     End Sub
 
+    ''' <summary>
+    ''' Runs a form's BackgroundWorker DoWork handler on this thread with its Filename field set, as the
+    ''' worker does once the file is chosen; returns the message it fails with, or Nothing.
+    ''' </summary>
+    Function Trabalhar(ByVal Janela As Form, ByVal Handler As String, ByVal Filename As String) As String
+        Dim Privado As Reflection.BindingFlags = Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance
+        Janela.GetType.GetField("Filename", Privado).SetValue(Janela, Filename)
+        Try
+            Janela.GetType.GetMethod(Handler, Privado).Invoke(Janela, {Janela, New System.ComponentModel.DoWorkEventArgs(Nothing)})
+            Return Nothing
+        Catch ex As Reflection.TargetInvocationException
+            Return ex.InnerException.Message
+        End Try
+    End Function
+
 End Module
