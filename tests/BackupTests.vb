@@ -5,7 +5,7 @@ Imports SIC.Objects
 ''' <summary>
 ''' Backups (FrmBackup, FrmPassaporte): the copy and its history, the restore of a backup's contacts
 ''' and categories, its checks and its password, and the backup's folder. The workers run on the
-''' test's thread; the restore's ending (Application.Exit) is left out.
+''' test's thread; the restore's ending (End) is left out.
 ''' </summary>
 <TestFixture>
 Public Class BackupTests

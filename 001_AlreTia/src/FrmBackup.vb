@@ -480,9 +480,10 @@ Public Class FrmBackup
             Carregar_Backups()
             MsgBox(My.Resources.Strings.BACKUP_RESTAURADO, MsgBoxStyle.Information, "AlreTia PRO 2014.3.2")
             Threading.Thread.Sleep(500)
-            ' The application closes only after a successful restore. A failure leaves it running
-            ' with the message shown.
-            Application.Exit()
+            ' The application ends only after a successful restore (End: under Mono,
+            ' Application.Exit inside this dialog leaves the program running without windows). A
+            ' failure leaves it running with the message shown.
+            End
         Else
             MsgBox(e.Error.Message, MsgBoxStyle.Critical, "AlreTia PRO 2014.3.2")
         End If
