@@ -216,6 +216,9 @@ Public Module Sistema
         End Select
         Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo(Cultura)
         Threading.Thread.CurrentThread.CurrentUICulture = New Globalization.CultureInfo(Cultura)
+        ' Mono gives the UI thread the default culture again once the first form has closed.
+        Globalization.CultureInfo.DefaultThreadCurrentCulture = Threading.Thread.CurrentThread.CurrentCulture
+        Globalization.CultureInfo.DefaultThreadCurrentUICulture = Threading.Thread.CurrentThread.CurrentUICulture
     End Sub
 #End Region
 
