@@ -70,9 +70,9 @@ Public Class DoubleBufferedListBox
             _SelectedIndex = Me.SelectedIndex
 
             _LastClickTime = Now.Ticks
-            ' Item heights are only measured again when the handle is rebuilt, so this recreation
-            ' lets the newly selected row grow to 56 px.
-            RecreateHandle()
+            ' Refresh measures the item heights again, so the newly selected row grows to 56 px
+            ' (Mono neither measures them again on a rebuilt handle nor survives a rebuild here).
+            Refresh()
         End If
     End Sub
 
