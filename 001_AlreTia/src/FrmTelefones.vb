@@ -162,10 +162,10 @@ Public Class FrmTelefones
                     For Each Lin As ListViewItem In .LstTelefones.Items
                         ' The focused row of FrmContatos.LstTelefones is taken as the entry being
                         ' edited and skipped, so EDIT needs a focused item there.
-                        If Lin.Text Like Me.TxtNome.Text And Lin.Index <> .LstTelefones.FocusedItem.Index Then
+                        If Lin.SubItems(1).Text Like Me.TxtNome.Text And Lin.Index <> .LstTelefones.FocusedItem.Index Then
                             Erros &= My.Resources.Strings.NOME_EXISTENTE & vbCrLf
                         End If
-                        If Lin.SubItems(1).Text Like Me.TxtTelefone.Text And Lin.Index <> .LstTelefones.FocusedItem.Index Then
+                        If Lin.SubItems(2).Text Like Me.TxtTelefone.Text And Lin.Index <> .LstTelefones.FocusedItem.Index Then
                             Erros &= My.Resources.Strings.TELEFONE_EXISTENTE & vbCrLf
                         End If
                     Next
