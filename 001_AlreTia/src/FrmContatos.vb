@@ -647,12 +647,16 @@ Public Class FrmContatos
 
             Contato.Site = TxtSite.Text
             Contato.Observacoes = TxtObservacoes.Text
+            ' An edit keeps the stored favourite flag, which this form does not show.
+            If Me.Codigo > 0 Then Contato.Favorito = Data.GetByCodigo(Me.Codigo).Tables(0).Rows(0).Item("Favorito")
 
             If Foto IsNot Nothing Then
                 ' Taxa is a percentage scale. When it is non-zero the crop and resize are applied
-                ' to the original image now, just before it is stored as PNG bytes.
+                ' to the original image now, just before it is stored as PNG bytes; Taxa 0 then
+                ' keeps a retried save from cropping the cropped image again.
                 If Foto.Taxa <> 0 Then
                     Foto.Imagem = Sistema.ResizeAndCropImage(Foto)
+                    Foto.Taxa = 0
                 End If
                 Contato.Foto = Sistema.ToPNGByteArray(Foto.Imagem)
             End If
