@@ -8,14 +8,6 @@ Imports SIC.Objects
 Public Class ContatosTests
     Inherits TestDatabase
 
-    Private Function Insert(ByVal Nome As String, Optional ByVal Categoria As UInteger = 0, Optional ByVal Email As String = "", Optional ByVal Nascimento As Date = Nothing) As Contato
-        Dim Item As New Contato With {.Nome = Nome, .Categoria = Categoria, .DataNascimento = Nascimento}
-
-        Item.Telefones.Add(New Contato.Telefone With {.Item = 1, .Nome = "Trabalho", .Numero = "3333-" & Nome.Length, .Email = Email})
-        Call New SIC.Business.Contatos().Insert(Item)
-        Return Item
-    End Function
-
     Private Shared Function Nomes(ByVal List As List(Of Contato)) As String()
         Return List.Select(Function(Item) Item.Nome).ToArray
     End Function
@@ -49,9 +41,9 @@ Public Class ContatosTests
     <Test>
     Public Sub By_letter_and_category()
         NewCategoria(1, "Amigos", True)
-        Insert("ana", 1)
-        Insert("Bruno")
-        Insert("1 Pizzaria")
+        NewContato("ana", 1)
+        NewContato("Bruno")
+        NewContato("1 Pizzaria")
         Dim Contatos As New SIC.Business.Contatos
 
         Assert.AreEqual({"ana"}, Nomes(Contatos.GetByLetraAndCategoria("A")))
@@ -63,8 +55,8 @@ Public Class ContatosTests
 
     <Test>
     Public Sub Search_by_name_phone_or_email_blind_to_accents_and_case()
-        Insert("Ána Sílvia", Email:="ana@alre.pt")
-        Insert("João")
+        NewContato("Ána Sílvia", Email:="ana@alre.pt")
+        NewContato("João")
         Dim Contatos As New SIC.Business.Contatos
 
         Assert.AreEqual({"Ána Sílvia"}, Nomes(Contatos.SearchByNome("ANA silvia")))
@@ -75,8 +67,8 @@ Public Class ContatosTests
 
     <Test>
     Public Sub Recent_after_an_access()
-        Dim Item As Contato = Insert("Ana")
-        Insert("Bruno")
+        Dim Item As Contato = NewContato("Ana")
+        NewContato("Bruno")
         Dim Contatos As New SIC.Business.Contatos
 
         Contatos.UpdateAcesso(Item.Codigo)
@@ -88,8 +80,8 @@ Public Class ContatosTests
 
     <Test>
     Public Sub Favourites()
-        Insert("Ana")
-        Dim Bruno As Contato = Insert("Bruno")
+        NewContato("Ana")
+        Dim Bruno As Contato = NewContato("Bruno")
         Dim Contatos As New SIC.Business.Contatos
 
         Assert.IsEmpty(Contatos.GetFavoritos())
@@ -102,9 +94,9 @@ Public Class ContatosTests
 
     <Test>
     Public Sub Birthdays_by_day_and_month_of_any_year()
-        Insert("Ana", Nascimento:=#3/15/1980#)
-        Insert("Bruno", Nascimento:=#3/16/1990#)
-        Insert("Carla")
+        NewContato("Ana", Nascimento:=#3/15/1980#)
+        NewContato("Bruno", Nascimento:=#3/16/1990#)
+        NewContato("Carla")
         Dim Contatos As New SIC.Business.Contatos
 
         Assert.AreEqual({"Ana"}, Nomes(Contatos.GetBirthdays(#3/15/2024#)))
@@ -113,8 +105,8 @@ Public Class ContatosTests
 
     <Test>
     Public Sub Rule_errors_duplicate_name_and_no_phones()
-        Insert("Ana")
-        Dim Erro As Exception = Assert.Catch(Sub() Insert("ANA"))
+        NewContato("Ana")
+        Dim Erro As Exception = Assert.Catch(Sub() NewContato("ANA"))
         StringAssert.Contains(Message("NOME_EXISTENTE"), Erro.Message)
 
         Erro = Assert.Catch(Sub() Call New SIC.Business.Contatos().Insert(New Contato With {.Nome = "Bruno"}))
@@ -122,9 +114,74 @@ Public Class ContatosTests
     End Sub
 
     <Test>
+    Public Sub Rule_errors_gathered_one_a_line_under_the_heading()
+        NewCategoria(1, "Antigos", False)
+        Dim Item As New Contato With {.Nome = "", .CNPJCPF = "111.222.333-44", .Categoria = 1, .DataNascimento = Date.MaxValue}
+
+        Dim Erro As Exception = Assert.Catch(Sub() Call New SIC.Business.Contatos().Insert(Item))
+        Assert.AreEqual(String.Join(vbCrLf, Message("ERROS") & ":", Message("NOME_INVALIDO"), Message("CPF_INVALIDO"), Message("CATEGORIA_INATIVA"), Message("DATA_NASCIMENTO_INVALIDA"), Message("SEM_TELEFONES"), ""), Erro.Message)
+        Assert.AreEqual("", CType(Erro, SIC.Objects.Geral.BusinessException).RowID)
+    End Sub
+
+    <Test>
+    Public Sub Rule_errors_CNPJ_for_companies_missing_category_and_the_check_turned_off()
+        Dim Contatos As New SIC.Business.Contatos
+        Dim Item As New Contato With {.Nome = "Pizzaria", .Tipo = Contato.eTipo.JURIDICA, .CNPJCPF = "529.982.247-25", .Categoria = 9}
+        Item.Telefones.Add(New Contato.Telefone With {.Item = 1, .Numero = "1"})
+
+        Dim Erro As Exception = Assert.Catch(Sub() Contatos.Insert(Item))
+        StringAssert.Contains(Message("CNPJ_INVALIDO") & vbCrLf & Message("CATEGORIA_NAO_ENCONTRADA"), Erro.Message)
+        Item.Categoria = 0
+        Contatos.VerificarCNPJCPF = False
+        Contatos.Insert(Item)
+        Assert.AreEqual(1, Contatos.GetTotalContatos())
+    End Sub
+
+    <Test>
+    Public Sub Update_rules_own_name_taken_code_and_code_zero()
+        Dim Ana As Contato = NewContato("Ana")
+        NewContato("Bruno")
+        Dim Contatos As New SIC.Business.Contatos
+
+        Contatos.Update(Ana.Codigo, Ana)
+        Ana.Codigo = 2
+        StringAssert.Contains(Message("CODIGO_EXISTENTE"), Assert.Catch(Sub() Contatos.Update(1, Ana)).Message)
+        Ana.Codigo = 0
+        StringAssert.Contains(Message("CODIGO_INVALIDO"), Assert.Catch(Sub() Contatos.Update(1, Ana)).Message)
+    End Sub
+
+    <Test>
+    Public Sub Letters_blind_to_accents_and_star_leaves_accented_initials_out()
+        NewContato("Érica")
+        NewContato("Ágata")
+        NewContato("9 Vidas")
+        Dim Contatos As New SIC.Business.Contatos
+
+        Assert.AreEqual({"Érica"}, Nomes(Contatos.GetByLetraAndCategoria("E")))
+        Assert.AreEqual({"Ágata"}, Nomes(Contatos.GetByLetraAndCategoria("A")))
+        Assert.AreEqual({"9 Vidas"}, Nomes(Contatos.GetByLetraAndCategoria("*")))
+    End Sub
+
+    <Test>
+    Public Sub Search_keeps_word_order_and_category_and_hides_inactive_categories()
+        NewCategoria(1, "Amigos", True)
+        NewCategoria(2, "Antigos", True)
+        NewContato("Ana Sílvia", 1)
+        NewContato("Ana Bela")
+        NewContato("Ana Velha", 2)
+        Call New SIC.Business.Categorias().Update(2, New Categoria With {.Codigo = 2, .Descricao = "Antigos", .Status = False})
+        Dim Contatos As New SIC.Business.Contatos
+
+        Assert.AreEqual({"Ana Bela", "Ana Sílvia"}, Nomes(Contatos.SearchByNome("ana")))
+        Assert.IsEmpty(Contatos.SearchByNome("silvia ana"))
+        Assert.AreEqual({"Ana Sílvia"}, Nomes(Contatos.SearchByNome("ana", 1)))
+        Assert.AreEqual({"Ana Bela"}, Nomes(Contatos.SearchByNome("ana", 0)))
+    End Sub
+
+    <Test>
     Public Sub Insert_rolled_back_is_gone()
         SIC.Business.Geral.BeginTransaction()
-        Insert("Ana")
+        NewContato("Ana")
         SIC.Business.Geral.RollBack()
 
         Assert.AreEqual(0, New SIC.Business.Contatos().GetTotalContatos())
@@ -134,9 +191,9 @@ Public Class ContatosTests
     <Test>
     Public Sub Report_by_letter_puts_letters_first_with_Jet_column_names()
         NewCategoria(1, "Amigos", True)
-        Insert("Bruno", 1)
-        Insert("1 Pizzaria")
-        Insert("ana")
+        NewContato("Bruno", 1)
+        NewContato("1 Pizzaria")
+        NewContato("ana")
 
         Dim Rows As DataRowCollection = New SIC.Business.Contatos().RelatorioByLetra(Nothing).Tables(0).Rows
         Assert.AreEqual({"ana", "Bruno", "1 Pizzaria"}, Rows.Cast(Of DataRow).Select(Function(Row) Row("Contatos.Nome")).ToArray)

@@ -53,6 +53,17 @@ Public MustInherit Class TestDatabase
         Return New Resources.ResourceManager("SIC.Business.Strings", GetType(SIC.Business.Contatos).Assembly).GetString(Name)
     End Function
 
+    ''' <summary>
+    ''' A contact inserted through SIC.Business with one phone "Trabalho" 3333-(length of Nome).
+    ''' </summary>
+    Protected Shared Function NewContato(ByVal Nome As String, Optional ByVal Categoria As UInteger = 0, Optional ByVal Email As String = "", Optional ByVal Nascimento As Date = Nothing) As SIC.Objects.Contato
+        Dim Item As New SIC.Objects.Contato With {.Nome = Nome, .Categoria = Categoria, .DataNascimento = Nascimento}
+
+        Item.Telefones.Add(New SIC.Objects.Contato.Telefone With {.Item = 1, .Nome = "Trabalho", .Numero = "3333-" & Nome.Length, .Email = Email})
+        Call New SIC.Business.Contatos().Insert(Item)
+        Return Item
+    End Function
+
     Protected Shared Sub NewCategoria(ByVal Codigo As Integer, ByVal Descricao As String, ByVal Status As Boolean)
         Call New SIC.Business.Categorias().Insert(New SIC.Objects.Categoria With {.Codigo = Codigo, .Descricao = Descricao, .Cor = SIC.Objects.Categoria.eCor.AZUL, .Status = Status})
     End Sub
