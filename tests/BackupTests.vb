@@ -127,7 +127,7 @@ Public Class BackupTests
             Janela.Show()
             Clicar(Janela, "BtnRestaurarBackup")
             Controle(Of ListView)(Janela, "LstBackups").Items(0).Selected = True
-            Chamar(Janela, "LstBackups_DoubleClick")
+            Chamar(Janela, "LstBackups_DoubleClick", Janela, EventArgs.Empty)
             Assert.AreEqual({Texto("FUNCAO_NAO_DISPONIVEL"), Texto("FUNCAO_NAO_DISPONIVEL")}, Caixas.Textos)
         End Using
     End Sub
@@ -143,7 +143,7 @@ Public Class BackupTests
             Janela.Show()
             For Each Linha As ListViewItem In Controle(Of ListView)(Janela, "LstBackups").Items
                 Linha.Selected = True
-                Chamar(Janela, "AbrirPastaToolStripMenuItem_Click")
+                Chamar(Janela, "AbrirPastaToolStripMenuItem_Click", Janela, EventArgs.Empty)
                 Linha.Selected = False
             Next
             Assert.AreEqual({Texto("PASTA_NAO_ENCONTRADA")}, Caixas.Textos)

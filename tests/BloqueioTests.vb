@@ -87,8 +87,8 @@ Public Class BloqueioTests
                                                Cancelado = Bloquear
                                                Clicar(Bloquear, "BtnCancelar")
                                            End Sub)
-            Chamar(Bloqueado, "LblRedefinir_Click")
-            Chamar(Bloqueado, "LblEsqueceu_Click")
+            Chamar(Bloqueado, "LblRedefinir_Click", Bloqueado, EventArgs.Empty)
+            Chamar(Bloqueado, "LblEsqueceu_Click", Bloqueado, EventArgs.Empty)
             Clicar(Bloqueado, "BtnEnviarEmail")
             Clicar(Bloqueado, "BtnEnviarEmail")
             Assert.AreEqual({Texto("EMAIL_ENVIADO"), Texto("EMAIL_10_MINUTOS")}, Caixas.Textos)
@@ -122,7 +122,7 @@ Public Class BloqueioTests
                                                Escrever(Bloquear, "TxtLembrete", "CAO")
                                                Clicar(Bloquear, "BtnProximo")
                                            End Sub)
-            Chamar(Bloqueado, "LblRedefinir_Click")
+            Chamar(Bloqueado, "LblRedefinir_Click", Bloqueado, EventArgs.Empty)
             Assert.AreEqual({Texto("PASSAPORTE_INVALIDO")}, Caixas.Textos)
             Assert.AreEqual("CAO", Controle(Of Label)(Bloqueado, "LblLembrete").Text)
             Assert.IsTrue(Aceita("trocada"))
@@ -133,7 +133,7 @@ Public Class BloqueioTests
                                                Clicar(Bloquear, "BtnProximo")
                                                Clicar(Bloquear, "BtnProximo")
                                            End Sub)
-            Chamar(Bloqueado, "LblRedefinir_Click")
+            Chamar(Bloqueado, "LblRedefinir_Click", Bloqueado, EventArgs.Empty)
             Assert.IsTrue(Bloqueado.IsDisposed)
         End Using
         Assert.IsFalse(AlreTia.Sistema.Verificar_Passaporte())

@@ -92,7 +92,7 @@ Public Class OpcoesTests
                                              Controle(Of RadioButton)(Opcoes, "RadSimples").Checked = True
                                              Clicar(Opcoes, "BtnConfirmar")
                                          End Sub)
-            Chamar(Principal, "BtnOpcoes_Click")
+            Chamar(Principal, "BtnOpcoes_Click", Principal, EventArgs.Empty)
             Dim Nova As Form = Application.OpenForms.OfType(Of AlreTia.FrmPrincipal).Single
             Assert.AreEqual(20, Controle(Of ListBox)(Nova, "LstContatos").ItemHeight)
             Using Imprimir As New AlreTia.FrmImprimir
