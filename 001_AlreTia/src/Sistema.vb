@@ -232,9 +232,9 @@ Public Module Sistema
         License = Nothing
         Key = Nothing
 
-        Dim Registro As String = New SIC.Business.Sistema().GetByCodigo(1).Tables(0).Rows(0).Item("Registro").ToString
-        If Registro.Contains("|") Then
-            License = New SIC.Administration.AlreTia2014.License With {.Nome = Registro.Split("|"c)(0), .Key = Registro.Split("|"c)(1)}
+        Dim Registro() As String = New SIC.Business.Sistema().GetByCodigo(1).Tables(0).Rows(0).Item("Registro").ToString.Split("|"c)
+        If Registro.Length > 1 Then
+            License = New SIC.Administration.AlreTia2014.License With {.Nome = Registro(0), .Key = Registro(1)}
             Key = New SIC.Administration.AlreTia2014.Key
             Key.Import(License.Key)
         End If
