@@ -38,8 +38,8 @@ Public Class AjustarFotoWindow
             Centralizar_Imagem()
         Else
             PicFoto.Margin = New Thickness(Foto.X, Foto.Y, 0, 0)
-            PicFoto.Width = Foto.Imagem.Width * (Foto.Taxa / 100)
-            PicFoto.Height = Foto.Imagem.Height * (Foto.Taxa / 100)
+            PicFoto.Width = Foto.Imagem.PixelWidth * (Foto.Taxa / 100)
+            PicFoto.Height = Foto.Imagem.PixelHeight * (Foto.Taxa / 100)
         End If
 
     End Sub
