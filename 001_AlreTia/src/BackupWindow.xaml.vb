@@ -213,9 +213,9 @@ Public Class BackupWindow
                                 Version_Minor = .Rows(0)("Version_Minor")
                                 Version_Revision = .Rows(0)("Version_Revision")
 
-                                ' These are string comparisons on the stored version parts. A
+                                ' These are numeric comparisons on the stored version parts. A
                                 ' match refuses the backup even after the user answers the prompt.
-                                If (Version_Major_Antiga = "2015" And (Version_Minor > "0" Or Version_Revision > "8")) Then
+                                If (Version_Major_Antiga = "2015" And (Val(Version_Minor) > 0 Or Val(Version_Revision) > 8)) Then
                                     If (MsgBox(My.Resources.Language.DB_NEWER, MsgBoxStyle.Question + MsgBoxStyle.YesNo, "AlreTia PRO 2015.0.8") = MsgBoxResult.Yes) Then
                                         Process.Start("http://www.vendor.example/alretia/")
                                     End If
