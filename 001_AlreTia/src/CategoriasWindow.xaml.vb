@@ -258,7 +258,7 @@ Public Class CategoriasWindow
     End Sub
 
     Private Sub Telas_SelectedIndexChanged(sender As Object, e As EventArgs) Handles Telas.SelectionChanged
-        If sender Is Telas Then
+        If CType(e, RoutedEventArgs).OriginalSource Is Telas Then
             Select Case Telas.SelectedIndex
                 Case 0
                     ' Leaving the search tab puts back the state the user was in before searching.
