@@ -65,10 +65,10 @@ Public Class ContatosWindow
             Return _Status
         End Get
         Set(value As eStatus)
-            ' StatusAnterior is written only when leaving Localizar, Novo or Pronto, so leaving
-            ' the search tab or a failed save can restore that state. Leaving Localizando fades
-            ' the progress ring out.
-            If _Status = eStatus.Localizar Or _Status = eStatus.Novo Or _Status = eStatus.Pronto Then
+            ' StatusAnterior is written only when leaving Localizar (except to start a search),
+            ' Novo, Editar or Pronto, so leaving the search tab or a failed save can restore that
+            ' state. Leaving Localizando fades the progress ring out.
+            If (_Status = eStatus.Localizar And value <> eStatus.Localizando) Or _Status = eStatus.Novo Or _Status = eStatus.Editar Or _Status = eStatus.Pronto Then
                 StatusAnterior = _Status
             ElseIf (Status = eStatus.Localizando) Then
                 Me.Resources("OnFinishLoadingStoryboard").Begin()
@@ -275,7 +275,7 @@ Public Class ContatosWindow
     End Sub
     Private Sub Texto_PreviewTextInput(ByVal sender As Object, ByVal e As System.Windows.Input.TextCompositionEventArgs) Handles TxtNome.PreviewTextInput, TxtDataNascimento.PreviewTextInput, TxtCNPJCPF.PreviewTextInput, TxtIERG.PreviewTextInput, TxtEndereco.PreviewTextInput, TxtNumero.PreviewTextInput, TxtCidade.PreviewTextInput, TxtBairro.PreviewTextInput, TxtUF.PreviewTextInput, TxtCEP.PreviewTextInput, TxtSite.PreviewTextInput, TxtObservacoes.PreviewTextInput
     End Sub
-    Private Sub Texto_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles TxtDataNascimento.LostFocus, TxtCNPJCPF.LostFocus, TxtCEP.LostFocus
+    Private Sub Texto_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles TxtNome.LostFocus, TxtDataNascimento.LostFocus, TxtCNPJCPF.LostFocus, TxtCEP.LostFocus
         If sender Is TxtNome Then
             LblPressione.Visibility = Visibility.Hidden 'Pressione Enter...
         ElseIf sender Is TxtDataNascimento Then
@@ -444,7 +444,7 @@ Public Class ContatosWindow
                 Next
                 ' A stored category missing from the active list shows a not-found text in the
                 ' combo instead of being selected.
-                If Not Encontrado Then CmbCategoria.Text = My.Resources.Language.CATEGORIA_NOT_FOUND & " (" & __Pesquisa.Rows(0).Item("Codigo") & ")"
+                If Not Encontrado Then CmbCategoria.Text = My.Resources.Language.CATEGORIA_NOT_FOUND & " (" & __Pesquisa.Rows(0).Item("Categoria") & ")"
                 ' DataNascimento and Foto may be DBNull. The other columns are assigned directly.
                 If Not __Pesquisa.Rows(0).Item("DataNascimento") Is DBNull.Value Then
                     TxtDataNascimento.Text = Format(__Pesquisa.Rows(0).Item("DataNascimento"), My.Resources.Language.DATE_FORMAT)
