@@ -157,14 +157,19 @@ Public NotInheritable Class FontManager
         If oldFont IsNot Nothing Then
             ' Reapplying the active font changes nothing and raises no event.
             If oldFont.Name <> newFont.Name Then
-                ' Only direct merged dictionaries are searched, with exact Uri equality. A font
+                ' Only direct merged dictionaries are searched, with exact Uri equality, or by
+                ' reference when the font has no Source. A font
                 ' nested deeper is left in place and no event fires.
-                Dim oldFontResourceDictionary As ResourceDictionary = resources.MergedDictionaries.FirstOrDefault(Function(d) d.Source = oldFont.Resources.Source)
+                Dim oldFontResourceDictionary As ResourceDictionary = resources.MergedDictionaries.FirstOrDefault(Function(d) If(oldFont.Resources.Source Is Nothing, d Is oldFont.Resources, d.Source = oldFont.Resources.Source))
                 If oldFontResourceDictionary IsNot Nothing Then
                     '// The currently active font is a merged dictionary
                     '// We must add the new font merged dictionary and remove the current one
                     resources.MergedDictionaries.Add(newFont.Resources)
                     resources.MergedDictionaries.Remove(oldFontResourceDictionary)
+                    fontChangedFlag = True
+                ElseIf oldFont.Resources Is resources Then
+                    '// The font keys were copied into these resources, so copy the new ones over them
+                    ChangeFont(resources, newFont)
                     fontChangedFlag = True
                 End If
             End If
