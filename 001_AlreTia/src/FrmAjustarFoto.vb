@@ -255,6 +255,7 @@ Public Class FrmAjustarFoto
         Foto.X = Sistema.GetMeasureInOriginalDPI(Foto.X, Grafi.DpiX)
         Foto.Y = Sistema.GetMeasureInOriginalDPI(Foto.Y, Grafi.DpiY)
         Foto.Taxa = Sistema.GetMeasureInOriginalDPI(Foto.Taxa, Grafi.DpiY)
+        Grafi.Dispose()
         Me.DialogResult = Windows.Forms.DialogResult.OK
         Me.Close()
 
