@@ -46,6 +46,7 @@ Public Class FrmBloqueado
                     Me.Refresh()
 
             End Select
+            g.Dispose()
         End Set
     End Property
 #End Region
@@ -59,11 +60,10 @@ Public Class FrmBloqueado
         Try
             Carregar_Dados()
         Catch ex As Exception
-            ' If no passport record can be loaded, the lock is skipped and the main form opens
-            ' anyway.
+            ' If no passport record can be loaded, the application closes without opening the
+            ' main form.
             MsgBox(ex.Message, MsgBoxStyle.Critical, "AlreTia PRO 2014.3.2")
-            FrmPrincipal.Show()
-            Close()
+            Fechar()
         End Try
 
     End Sub
@@ -88,6 +88,7 @@ Public Class FrmBloqueado
     Private Sub Form_Paint(ByVal sender As Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles Me.Paint
         Dim P As New Pen(Color.FromArgb(255, 66, 115, 220))
         e.Graphics.DrawLine(P, 0, Me.Banner.Height + 1, Me.Banner.Width, Me.Banner.Height + 1)
+        P.Dispose()
         ' The white line sits one pixel under the dark gray line, 30 pixels above the button band.
         e.Graphics.DrawLine(Pens.White, 0, Me.Height - Me.PanelControls.Height - 30 + 1, Me.Width, Me.Height - Me.PanelControls.Height - 30 + 1)
         e.Graphics.DrawLine(Pens.DarkGray, 0, Me.Height - Me.PanelControls.Height - 30, Me.Width, Me.Height - Me.PanelControls.Height - 30)
