@@ -526,7 +526,7 @@ Public Class FrmCategorias
         LblEscolherItem.Visible = False
         LstResultados.Items.Clear()
         If e.Error Is Nothing Then
-            If Not e.Result Is Nothing Then
+            If Not e.Result Is Nothing AndAlso e.Result.Count > 0 Then
                 LstResultados.Items.AddRange(e.Result.ToArray)
                 LstResultados.Items(0).Selected = True
                 LstResultados.Focus()
@@ -574,7 +574,9 @@ Public Class FrmCategorias
             e.Graphics.TextRenderingHint = System.Drawing.Text.TextRenderingHint.ClearTypeGridFit
             e.Graphics.TextContrast = 0
             If (e.State And DrawItemState.Focus) <> 0 Then
-                e.Graphics.FillRectangle(New SolidBrush(colorSelect), New Rectangle(e.Bounds.X, e.Bounds.Y, e.Bounds.Width, e.Bounds.Height))
+                Using selectBrush As New SolidBrush(colorSelect)
+                    e.Graphics.FillRectangle(selectBrush, New Rectangle(e.Bounds.X, e.Bounds.Y, e.Bounds.Width, e.Bounds.Height))
+                End Using
                 foreground = Brushes.Black
             Else
                 foreground = Brushes.Black
@@ -591,14 +593,17 @@ Public Class FrmCategorias
                     backgroundBrush = Brushes.White
                 End If
                 e.Graphics.FillRectangle(backgroundBrush, New Rectangle(e.Bounds.X, e.Bounds.Y, e.Bounds.Width, e.Bounds.Height))
+                If backgroundBrush IsNot Brushes.White Then backgroundBrush.Dispose()
             End If
 
             ' Colour swatch of 14x14 at a 2-pixel inset, with a translucent inner highlight and an
             ' outer border. The text starts at 25 pixels to clear it.
-            e.Graphics.FillRectangle(New SolidBrush(Sistema.Cores(CType(item.Codigo, Categoria.eCor))), e.Bounds.Left + 2, e.Bounds.Top + 2, 14, 14)
-            e.Graphics.DrawRectangle(New Pen(Color.FromArgb(100, 255, 255, 255)), e.Bounds.Left + 3, e.Bounds.Top + 3, 13, 13)
-            e.Graphics.DrawRectangle(New Pen(Sistema.Borders(CType(item.Codigo, Categoria.eCor))), e.Bounds.Left + 2, e.Bounds.Top + 2, 14, 14)
-            e.Graphics.DrawString(item.Descricao, New Font("Tahoma", 8.0F, FontStyle.Regular), foreground, e.Bounds.X + 25, e.Bounds.Y + 2)
+            Using swatchBrush As New SolidBrush(Sistema.Cores(CType(item.Codigo, Categoria.eCor))), highlightPen As New Pen(Color.FromArgb(100, 255, 255, 255)), borderPen As New Pen(Sistema.Borders(CType(item.Codigo, Categoria.eCor))), textFont As New Font("Tahoma", 8.0F, FontStyle.Regular)
+                e.Graphics.FillRectangle(swatchBrush, e.Bounds.Left + 2, e.Bounds.Top + 2, 14, 14)
+                e.Graphics.DrawRectangle(highlightPen, e.Bounds.Left + 3, e.Bounds.Top + 3, 13, 13)
+                e.Graphics.DrawRectangle(borderPen, e.Bounds.Left + 2, e.Bounds.Top + 2, 14, 14)
+                e.Graphics.DrawString(item.Descricao, textFont, foreground, e.Bounds.X + 25, e.Bounds.Y + 2)
+            End Using
             e.DrawFocusRectangle()
 
         End If
