@@ -24,6 +24,7 @@ Public Class FrmImportar
 
         Dim BlueThinLine As Pen = New Pen(System.Drawing.Color.FromArgb(255, 66, 115, 220))
         e.Graphics.DrawLine(BlueThinLine, 0, Banner.Height + 1, Banner.Width, Banner.Height + 1)
+        BlueThinLine.Dispose()
         e.Graphics.DrawLine(Pens.White, 0, Me.Height - Me.PanelControls.Height - 29, Me.Width, Me.Height - Me.PanelControls.Height - 29)
         e.Graphics.DrawLine(Pens.DarkGray, 0, Me.Height - Me.PanelControls.Height - 30, Me.Width, Me.Height - Me.PanelControls.Height - 30)
 
@@ -188,13 +189,13 @@ Public Class FrmImportar
                             ElseIf ExitCode = SIC.Importer.Geral.eExitCode.Ok_VersionNewer Then
 
                                 C.Tipo = CByte(xRowC("Tipo"))
-                                C.CNPJCPF = xRowC("CNPJCPF")
-                                C.IERG = xRowC("IERG")
+                                If xRowC("CNPJCPF") IsNot DBNull.Value Then C.CNPJCPF = xRowC("CNPJCPF")
+                                If xRowC("IERG") IsNot DBNull.Value Then C.IERG = xRowC("IERG")
                                 If xRowC("DataNascimento") IsNot DBNull.Value Then C.DataNascimento = CDate(xRowC("DataNascimento"))
-                                C.Numero = xRowC("Numero")
-                                C.Bairro = xRowC("Bairro")
-                                C.Site = xRowC("Site")
-                                C.Observacoes = xRowC("Observacoes")
+                                If xRowC("Numero") IsNot DBNull.Value Then C.Numero = xRowC("Numero")
+                                If xRowC("Bairro") IsNot DBNull.Value Then C.Bairro = xRowC("Bairro")
+                                If xRowC("Site") IsNot DBNull.Value Then C.Site = xRowC("Site")
+                                If xRowC("Observacoes") IsNot DBNull.Value Then C.Observacoes = xRowC("Observacoes")
 
                             Else
                                 C.Tipo = Contato.eTipo.FISICA
