@@ -57,6 +57,7 @@ Public Class FrmImprimir
         Dim pAzul As New Pen(Color.FromArgb(255, 66, 115, 220))
 
         e.Graphics.DrawLine(pAzul, 0, Banner.Height + 1, Banner.Width, Banner.Height + 1)
+        pAzul.Dispose()
         ' These two lines draw a separator 29 and 30 pixels above the bottom button panel.
         e.Graphics.DrawLine(Pens.White, 0, Me.Height - PanelControls.Height - 29, Me.Width, Me.Height - PanelControls.Height - 29)
         e.Graphics.DrawLine(Pens.DarkGray, 0, Me.Height - PanelControls.Height - 30, Me.Width, Me.Height - PanelControls.Height - 30)
@@ -106,6 +107,7 @@ Public Class FrmImprimir
 
             If sender Is BtnImpressora Then
 
+                PrintDialog.Document = PrintDocument
                 If PrintDialog.ShowDialog() = System.Windows.Forms.DialogResult.OK Then
                     PrintDocument.Print()
                 End If
@@ -118,6 +120,7 @@ Public Class FrmImprimir
                 PrintPreviewDialog.PrintPreviewControl.Zoom = 1.0
                 PrintPreviewDialog.Text = "AlreTia PRO 2014.3.2"
                 PrintPreviewDialog.ShowDialog()
+                PrintPreviewDialog.Dispose()
 
             End If
         Catch ex As Exception
