@@ -246,8 +246,10 @@ Public Class FrmOpcoes
                 BackColor = Color.FromArgb(255, 51, 153, 255)
                 ForeColor = Color.White
 
-                e.Graphics.FillRectangle(New SolidBrush(BackColor), e.Bounds.Left, e.Bounds.Top, _
-                                         e.Bounds.Width, e.Bounds.Height)
+                Using FundoBrush As New SolidBrush(BackColor)
+                    e.Graphics.FillRectangle(FundoBrush, e.Bounds.Left, e.Bounds.Top, _
+                                             e.Bounds.Width, e.Bounds.Height)
+                End Using
             Else
 
                 ' Unselected rows alternate light blue on even indexes and white on odd ones.
@@ -257,15 +259,19 @@ Public Class FrmOpcoes
                     BackColor = Color.White
                 End If
 
-                e.Graphics.FillRectangle(New SolidBrush(BackColor), e.Bounds.Left, e.Bounds.Top, _
-                                         e.Bounds.Width, e.Bounds.Height)
+                Using FundoBrush As New SolidBrush(BackColor)
+                    e.Graphics.FillRectangle(FundoBrush, e.Bounds.Left, e.Bounds.Top, _
+                                             e.Bounds.Width, e.Bounds.Height)
+                End Using
                 ForeColor = Color.FromArgb(255, 40, 40, 50)
 
             End If
 
             e.Graphics.DrawImage(Idioma.Image, e.Bounds.Left + 7, e.Bounds.Top + 7, Idioma.Image.Width, Idioma.Image.Height)
-            e.Graphics.DrawString(Idioma.Nome, New Font("Arial", 11, FontStyle.Bold), Brushes.Black, e.Bounds.Left + 50, e.Bounds.Y + 7)
-            e.Graphics.DrawString(Idioma.Completo, New Font("Arial", 8, FontStyle.Regular), Brushes.Black, e.Bounds.Left + 51, e.Bounds.Y + 27)
+            Using TextoBrush As New SolidBrush(ForeColor), NomeFont As New Font("Arial", 11, FontStyle.Bold), CompletoFont As New Font("Arial", 8, FontStyle.Regular)
+                e.Graphics.DrawString(Idioma.Nome, NomeFont, TextoBrush, e.Bounds.Left + 50, e.Bounds.Y + 7)
+                e.Graphics.DrawString(Idioma.Completo, CompletoFont, TextoBrush, e.Bounds.Left + 51, e.Bounds.Y + 27)
+            End Using
 
         End If
 
