@@ -22,6 +22,7 @@ Public Class FrmPassaporte
         Dim pen As New Pen(Color.FromArgb(255, 66, 115, 220))
         'Linha superior separadora do painel principal
         e.Graphics.DrawLine(pen, 0, Me.Banner.Height + 1, Me.Banner.Width, Me.Banner.Height + 1)
+        pen.Dispose()
         'Painel inferior de botões
         e.Graphics.DrawLine(Pens.White, 0, Me.Height - Me.PanelControls.Height - 29, Me.Width, Me.Height - Me.PanelControls.Height - 29)
         e.Graphics.DrawLine(Pens.DarkGray, 0, Me.Height - Me.PanelControls.Height - 30, Me.Width, Me.Height - Me.PanelControls.Height - 30)
