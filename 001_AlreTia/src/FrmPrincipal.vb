@@ -284,14 +284,16 @@ Public Class FrmPrincipal
 
             Dim Cat As Object = CmbCategorias.Items(e.Index)
             If e.State And DrawItemState.Focus Then
-                If Not (e.State And DrawItemState.ComboBoxEdit) Then
-                    e.Graphics.FillRectangle(New SolidBrush(BackColorFocus), New Rectangle(e.Bounds.X, e.Bounds.Y, e.Bounds.Width, e.Bounds.Height))
+                If (e.State And DrawItemState.ComboBoxEdit) = 0 Then
+                    Using FocusBrush As New SolidBrush(BackColorFocus)
+                        e.Graphics.FillRectangle(FocusBrush, New Rectangle(e.Bounds.X, e.Bounds.Y, e.Bounds.Width, e.Bounds.Height))
+                    End Using
                     ForeColorBrush = Brushes.Black
                 Else
                     ForeColorBrush = Brushes.Black
                 End If
             Else
-                If Not (e.State And DrawItemState.ComboBoxEdit) Then
+                If (e.State And DrawItemState.ComboBoxEdit) = 0 Then
                     ' Even rows of the open list get the tinted background and odd rows get white.
                     ' The closed box is always white.
                     If e.Index Mod 2 = 0 Then
@@ -303,6 +305,7 @@ Public Class FrmPrincipal
                     BackColorBrush = Brushes.White
                 End If
                 e.Graphics.FillRectangle(BackColorBrush, New Rectangle(e.Bounds.X, e.Bounds.Y, e.Bounds.Width, e.Bounds.Height))
+                If Not BackColorBrush Is Brushes.White Then BackColorBrush.Dispose()
                 ' Inactive categories are drawn in grey.
                 If Cat.Status = True Then ForeColorBrush = Brushes.Black Else ForeColorBrush = Brushes.Gray
             End If
@@ -311,17 +314,26 @@ Public Class FrmPrincipal
             If Not CmbCategorias.Items(e.Index).Cor = Categoria.eCor.TODAS Then
                 ' A 14 px square is centred on the row. In a 30 px row starting at Top, it spans
                 ' Top + 8 to Top + 22.
-                e.Graphics.FillRectangle(New SolidBrush(Sistema.Cores(CmbCategorias.Items(e.Index).Cor)), e.Bounds.Left + 2, e.Bounds.Top + (e.Bounds.Bottom - e.Bounds.Top) \ 2 - 7, 14, 14)
-                e.Graphics.DrawRectangle(New Pen(Color.FromArgb(100, 255, 255, 255)), e.Bounds.Left + 3, e.Bounds.Top + (e.Bounds.Bottom - e.Bounds.Top) \ 2 - 6, 13, 13)
-                e.Graphics.DrawRectangle(New Pen(Sistema.Borders(CmbCategorias.Items(e.Index).Cor)), e.Bounds.Left + 2, e.Bounds.Top + (e.Bounds.Bottom - e.Bounds.Top) \ 2 - 7, 14, 14)
+                Using CorBrush As New SolidBrush(Sistema.Cores(CmbCategorias.Items(e.Index).Cor))
+                    e.Graphics.FillRectangle(CorBrush, e.Bounds.Left + 2, e.Bounds.Top + (e.Bounds.Bottom - e.Bounds.Top) \ 2 - 7, 14, 14)
+                End Using
+                Using LuzPen As New Pen(Color.FromArgb(100, 255, 255, 255))
+                    e.Graphics.DrawRectangle(LuzPen, e.Bounds.Left + 3, e.Bounds.Top + (e.Bounds.Bottom - e.Bounds.Top) \ 2 - 6, 13, 13)
+                End Using
+                Using BordaPen As New Pen(Sistema.Borders(CmbCategorias.Items(e.Index).Cor))
+                    e.Graphics.DrawRectangle(BordaPen, e.Bounds.Left + 2, e.Bounds.Top + (e.Bounds.Bottom - e.Bounds.Top) \ 2 - 7, 14, 14)
+                End Using
             Else
-                e.Graphics.DrawImage(My.Resources.all, e.Bounds.Left + 2, e.Bounds.Top + (e.Bounds.Bottom - e.Bounds.Top) \ 2 - My.Resources.all.Height \ 2, 15, 15)
+                Using AllImage As Image = My.Resources.all
+                    e.Graphics.DrawImage(AllImage, e.Bounds.Left + 2, e.Bounds.Top + (e.Bounds.Bottom - e.Bounds.Top) \ 2 - AllImage.Height \ 2, 15, 15)
+                End Using
             End If
 
             'Escrevendo
             e.Graphics.DrawString(Cat.Descricao, mFont, ForeColorBrush, e.Bounds.X + 25, e.Bounds.Top + (e.Bounds.Bottom - e.Bounds.Top) / 2 - e.Graphics.MeasureString(CmbCategorias.Items(e.Index).Descricao, mFont).Height / 2)
             e.DrawFocusRectangle()
         End If
+        mFont.Dispose()
     End Sub
 
     '------------------------------------------------------------------------------------------------
@@ -470,18 +482,21 @@ Public Class FrmPrincipal
 
     ''' <summary>
     ''' Runs on the worker thread. It polls every 100 ms and leaves without searching once the box
-    ''' is empty or Abortar_Thread has cleared LastModified. After a search it clears the letter and
-    ''' LastModified, so the next keystroke starts a new worker.
+    ''' is empty or Abortar_Thread has cleared LastModified. After a search it clears the letter, and
+    ''' clears LastModified unless a keystroke came during the search, in which case it waits again.
     ''' </summary>
     Public Sub ThreadPesquisar_Run()
         Do
             If Not LastModified = Nothing And Not TxtPesquisar.Text.Trim = String.Empty Then
-                Dim Interval As TimeSpan = New TimeSpan(Now.Ticks - LastModified.Ticks)
-                If Interval.Milliseconds >= 750 Then
+                Dim Inicio As DateTime = LastModified
+                Dim Interval As TimeSpan = New TimeSpan(Now.Ticks - Inicio.Ticks)
+                If Interval.TotalMilliseconds >= 750 Then
                     Pesquisar_Contatos()
                     Selected_Label_Nothing()
-                    LastModified = Nothing
-                    Exit Do
+                    If LastModified = Inicio Then
+                        LastModified = Nothing
+                        Exit Do
+                    End If
                 Else
                     Thread.Sleep(100)
                 End If
@@ -495,6 +510,8 @@ Public Class FrmPrincipal
         Try
             Preencher_Contatos(Contatos.SearchByNome(TxtPesquisar.Text.Trim, Me.SelectedCategoria.Codigo))
             Imagem_Pesquisar(eImagemPesquisar.PESQUISAR)
+        Catch ex As ThreadAbortException
+            Throw
         Catch ex As Exception
             ' The icon is reset before the message box, so a failed search does not leave the
             ' cancel state shown.
@@ -716,9 +733,11 @@ Public Class FrmPrincipal
             Dim Datas As New List(Of DateTime)
             For Each Row As DataRow In DataResults.Tables(0).Rows
                 ' Only month and day matter for AnnuallyBoldedDates, so the current year is used
-                ' to build each date. A day 29 of month 2 in a non-leap year makes this
-                ' constructor throw. The catch then leaves the bolded dates unchanged.
-                Datas.Add(New DateTime(Year(Today), CInt(Row("Mes")), CInt(Row("Dia"))))
+                ' to build each date. A day that does not exist in that year, such as day 29 of
+                ' month 2 in a non-leap year, is skipped.
+                If CInt(Row("Dia")) <= DateTime.DaysInMonth(Year(Today), CInt(Row("Mes"))) Then
+                    Datas.Add(New DateTime(Year(Today), CInt(Row("Mes")), CInt(Row("Dia"))))
+                End If
             Next
             Calendar.AnnuallyBoldedDates = Datas.ToArray
         Catch ex As Exception
