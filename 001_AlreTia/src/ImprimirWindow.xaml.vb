@@ -138,10 +138,12 @@ Public Class ImprimirWindow
 
             If sender Is Me.BtnImpressora Then
 
-                Dim Print As New Controls.PrintDialog
-                ' ShowDialog returns a nullable Boolean; only True, not False or Nothing, starts
-                ' printing.
-                If Print.ShowDialog = True Then Me.PrintDocument.Print()
+                Dim Print As New PrintDialog
+                Print.UseEXDialog = True
+                Print.Document = Me.PrintDocument
+                ' The dialog writes the chosen printer and settings into the document; only OK
+                ' starts printing.
+                If Print.ShowDialog = Windows.Forms.DialogResult.OK Then Me.PrintDocument.Print()
 
             Else
 
@@ -153,6 +155,8 @@ Public Class ImprimirWindow
                 Me.PrintPreviewDialog.Text = "AlreTia PRO 2015.0.8"
 
                 Me.PrintPreviewDialog.ShowDialog()
+                Me.PrintPreviewDialog.Dispose()
+                Me.PrintDocument.Dispose()
 
             End If
 
