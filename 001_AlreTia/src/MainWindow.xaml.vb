@@ -219,7 +219,7 @@ Public Class MainWindow : Inherits System.Windows.Window
 
     Private Sub DatePicker_SelectedDateChanged(ByVal sender As Object, ByVal e As System.Windows.Controls.SelectionChangedEventArgs) Handles DatePicker.SelectedDateChanged
         ' The date only filters in birthday mode. Other modes ignore changes.
-        If Model.Tipo = ViewModel.eTipo.Aniversariantes Then
+        If Model.Tipo = ViewModel.eTipo.Aniversariantes AndAlso DatePicker.SelectedDate.HasValue Then
             Model.SelectedDate = DatePicker.SelectedDate.Value
             Carregar_Contatos()
         End If
@@ -474,7 +474,8 @@ Public Class MainWindow : Inherits System.Windows.Window
         Do While (LastModified <> Date.MinValue And ToSearch <> String.Empty)
             Dim interval As New TimeSpan(Now.Ticks - LastModified.Ticks)
 
-            If interval.Milliseconds >= 750 Then
+            If interval.TotalMilliseconds >= 750 Then
+                Dim Started As Date = LastModified
                 Try
                     Model.Contatos = New ObjectModel.ObservableCollection(Of Contato)(Contatos.SearchByNome(ToSearch, Model.SelectedCategoria.Codigo))
                     ' Only the control updates are marshalled, because WPF controls belong to the
@@ -487,14 +488,18 @@ Public Class MainWindow : Inherits System.Windows.Window
 
                                              Me.Status = eStatus.Pronto
                                          End Sub)
+                Catch ex As ThreadAbortException
+                    Throw
                 Catch ex As Exception
                     MsgBox(ex.Message, MsgBoxStyle.Critical + MsgBoxStyle.OkOnly, "AlreTia PRO 2015.0.8")
                 End Try
 
-                ' Marks the search as done and ends the thread. The next non-empty keystroke
-                ' starts a new one.
-                LastModified = Date.MinValue
-                Exit Do
+                ' Marks the search as done and ends the thread, unless a keystroke arrived during
+                ' the query. The next non-empty keystroke starts a new one.
+                If LastModified = Started Then
+                    LastModified = Date.MinValue
+                    Exit Do
+                End If
             End If
 
             Thread.Sleep(100)
@@ -625,6 +630,9 @@ Public Class MainWindow : Inherits System.Windows.Window
     End Sub
 
     Private Sub BtnImprimir_Click(ByVal sender As System.Object, ByVal e As System.Windows.RoutedEventArgs) Handles BtnImprimir.Click
+        If Model.Contatos Is Nothing Then
+            Exit Sub
+        End If
 
         Dim w As New ImprimirWindow With {.Items = Model.Contatos.ToList()}
         w.ShowDialog()
@@ -815,8 +823,14 @@ Public Class MainWindow : Inherits System.Windows.Window
                     Case eTipo.Aniversariantes
                         DirectCast(Owner.Resources("OnUnselectBirthdaysStoryboard"), System.Windows.Media.Animation.Storyboard).Begin()
                         SelectedDate = Today
+                        ' The picker shows the reset date too. The new type is stored first, so
+                        ' the picker's change event does not load.
+                        _Tipo = value
+                        Owner.DatePicker.SelectedDate = Today
                 End Select
 
+                ' Stored before any load starts, so the worker reads the new type.
+                _Tipo = value
                 Select Case value
                     Case eTipo.Todos : Owner.HistoryVisibility = Visibility.Collapsed
                     Case eTipo.Recentes
@@ -840,7 +854,6 @@ Public Class MainWindow : Inherits System.Windows.Window
                         End If
                         Owner.Carregar_Contatos()
                 End Select
-                _Tipo = value
             End Set
         End Property
 
