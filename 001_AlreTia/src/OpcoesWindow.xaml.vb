@@ -247,12 +247,12 @@ Public Class OpcoesWindow
             ' Rewrites the database configuration only when the path differs from the full path
             ' loaded at startup, or when HasError is set; otherwise the database is neither
             ' checked nor touched.
-            If TxtCaminho.Text <> DBInfo.Filename Or Me.HasError Then
+            If DBInfo Is Nothing OrElse TxtCaminho.Text <> DBInfo.Filename Or Me.HasError Then
                 Dim DB_Info As New OleDBDatabase
                 With DB_Info
                     .Provider = "Microsoft.JET.OLEDB.4.0"
                     .Filename = TxtCaminho.Text
-                    .Password = DBInfo.Password
+                    .Password = If(DBInfo Is Nothing, Nothing, DBInfo.Password)
                 End With
 
                 ' The new settings are installed before Verificar_BD so the check runs against the
@@ -286,7 +286,7 @@ Public Class OpcoesWindow
                     Dim System As New SIC.Functions.Sistema
                     ' FileMode.Create truncates an existing file, so a failed write leaves the old
                     ' configuration lost.
-                    Dim Writer As New BinaryWriter(New FileStream(Sistema.DATABASE_XML, FileMode.Create))
+                    Using Writer As New BinaryWriter(New FileStream(Sistema.DATABASE_XML, FileMode.Create))
                     Dim Key() As Integer = System.Encrypt(DB_Info.ToXML, Nothing)
 
                     ' BinaryWriter writes this string with a length prefix, then each integer as 4
@@ -299,6 +299,7 @@ Public Class OpcoesWindow
                     Next
 
                     Writer.Close()
+                    End Using
                     msgRestart = True
                 Catch ex As Exception
                     MsgBox(ex.Message, MsgBoxStyle.Critical, "AlreTia PRO 2015.0.8")
