@@ -110,6 +110,9 @@ Public Class Aniversariantes
             Sistema.Functions.DrawStringCenterAligned(e.Graphics, Format(Mes, "00"), Fonte_Titulo, Brushes.White, e.PageBounds.Right - 38, e.PageBounds.Right, Top + (Height / 2) - 15)
             Sistema.Functions.DrawStringCenterAligned(e.Graphics, Left(MonthName(Mes, True).ToUpper, 3), Fonte_SubTitulo, Brushes.White, e.PageBounds.Right - 38, e.PageBounds.Right, Top + (Height / 2) + 2)
         End If
+        Fonte_Titulo.Dispose()
+        Fonte_SubTitulo.Dispose()
+        Brush_Sombreamento.Dispose()
     End Sub
     Private Sub Imprimir_Mes(ByVal e As System.Drawing.Printing.PrintPageEventArgs)
         With DataSet.Tables(0)
@@ -126,9 +129,11 @@ Public Class Aniversariantes
         End With
     End Sub
     Private Sub Imprimir_SubCabecalho(ByVal e As System.Drawing.Printing.PrintPageEventArgs)
-        e.Graphics.DrawString(My.Resources.Language.NOME.ToUpper, Fonte_Bold, New SolidBrush(Text_Color), e.MarginBounds.Left, Y)
-        Sistema.Functions.DrawStringRightAligned(e.Graphics, My.Resources.Language.DATA_NASCIMENTO.ToUpper, Fonte_Bold, New SolidBrush(Text_Color), e.MarginBounds.Right - 200, Y)
-        Sistema.Functions.DrawStringRightAligned(e.Graphics, My.Resources.Language.CATEGORIA.ToUpper, Fonte_Bold, New SolidBrush(Text_Color), e.MarginBounds.Right, Y)
+        Dim Brush_Texto As New SolidBrush(Text_Color)
+        e.Graphics.DrawString(My.Resources.Language.NOME.ToUpper, Fonte_Bold, Brush_Texto, e.MarginBounds.Left, Y)
+        Sistema.Functions.DrawStringRightAligned(e.Graphics, My.Resources.Language.DATA_NASCIMENTO.ToUpper, Fonte_Bold, Brush_Texto, e.MarginBounds.Right - 200, Y)
+        Sistema.Functions.DrawStringRightAligned(e.Graphics, My.Resources.Language.CATEGORIA.ToUpper, Fonte_Bold, Brush_Texto, e.MarginBounds.Right, Y)
+        Brush_Texto.Dispose()
         Y += 18
         e.Graphics.DrawLine(Pens.Black, e.MarginBounds.Left, Y, e.MarginBounds.Right, Y)
         Y += 2
@@ -152,6 +157,7 @@ Public Class Aniversariantes
             e.Graphics.DrawString(.Rows(RegistroAtual)("Contatos.Nome"), Fonte_Bold, Brushes.Black, New RectangleF(e.MarginBounds.Left, Y, e.MarginBounds.Width - 270, 15))
             Sistema.Functions.DrawStringRightAligned(e.Graphics, Format(.Rows(RegistroAtual)("DataNascimento"), My.Resources.Language.DATE_FORMAT), Fonte_Bold, Brushes.Black, e.MarginBounds.Right - 200, Y)
             e.Graphics.DrawString(IIf(.Rows(RegistroAtual)("Descricao") Is DBNull.Value, My.Resources.Language.SEM_CATEGORIA, .Rows(RegistroAtual)("Descricao")), Fonte_Bold, Brushes.Black, New RectangleF(e.MarginBounds.Right - 200, Y, 200, 20), Formato)
+            Formato.Dispose()
             Y += 20
             Select Case Tipo
                 Case eTipo.BASICO : Fase = eFase.TELEFONES
@@ -171,8 +177,8 @@ Public Class Aniversariantes
                 e.Graphics.DrawLine(Pens.LightGray, e.MarginBounds.Left, Y, e.MarginBounds.Right, Y)
                 Y += 2
                 If .Rows(RegistroAtual)("CNPJCPF") <> String.Empty Or .Rows(RegistroAtual)("IERG") <> String.Empty Then
-                    e.Graphics.DrawString(IIf(CNPJCPF, "CNPJ/CPF: ", My.Resources.Language.CNPJCPF_GERAL & ": ") & .Rows(RegistroAtual)("CNPJCPF"), Fonte_Italic, Brushes.Black, New RectangleF(e.MarginBounds.Left, Y, 300, 15))
                     If .Rows(RegistroAtual)("CNPJCPF") <> String.Empty Then
+                        e.Graphics.DrawString(IIf(CNPJCPF, "CNPJ/CPF: ", My.Resources.Language.CNPJCPF_GERAL & ": ") & .Rows(RegistroAtual)("CNPJCPF"), Fonte_Italic, Brushes.Black, New RectangleF(e.MarginBounds.Left, Y, 300, 15))
                         e.Graphics.DrawString(IIf(IERG, "IE/RG: ", My.Resources.Language.IERG_GERAL & ": ") & .Rows(RegistroAtual)("IERG"), Fonte_Italic, Brushes.Black, New RectangleF(e.MarginBounds.Left + 310, Y, 250, 15))
                     Else
                         e.Graphics.DrawString(IIf(IERG, "IE/RG: ", My.Resources.Language.IERG_GERAL & ": ") & .Rows(RegistroAtual)("IERG"), Fonte_Italic, Brushes.Black, New RectangleF(e.MarginBounds.Left, Y, 300, 15))
@@ -259,7 +265,9 @@ Public Class Aniversariantes
                     Dim Formato As New StringFormat
                     Formato.Trimming = StringTrimming.EllipsisCharacter
                     If Background Then
-                        e.Graphics.FillRectangle(New SolidBrush(Background_Color), New Rectangle(e.MarginBounds.Left, Y - 2, e.MarginBounds.Width, Height))
+                        Using Brush_Fundo As New SolidBrush(Background_Color)
+                            e.Graphics.FillRectangle(Brush_Fundo, New Rectangle(e.MarginBounds.Left, Y - 2, e.MarginBounds.Width, Height))
+                        End Using
                         Background = False
                     Else
                         Background = True
@@ -274,6 +282,7 @@ Public Class Aniversariantes
                     e.Graphics.DrawString(.Rows(RegistroAtual)("Telefone"), Fonte_Small, Brushes.Black, New RectangleF(e.MarginBounds.Left + Width1 + 80, Y + 2, Width2, 100), Formato)
                     Formato.Alignment = StringAlignment.Far
                     e.Graphics.DrawString(.Rows(RegistroAtual)("Email"), Fonte_Small, Brushes.Black, New RectangleF(e.MarginBounds.Left + Width1 + Width2 + 100, Y + 2, Width3, 100), Formato)
+                    Formato.Dispose()
                     Y += Height
                     RegistroAtual += 1
                 Else
