@@ -99,7 +99,7 @@ Namespace Reports
             ' The margin height is split into POSITION_MAX bands. For example 1040 / 16 = 65 units
             ' per band, and Position picks the band.
             Height = CInt(e.MarginBounds.Height / POSITION_MAX)
-            Top = e.MarginBounds.Top + (Height * (Position - 1))
+            Top = e.MarginBounds.Top + (Height * (If(Fase = eFase.CATEGORIA, Position Mod POSITION_MAX + 1, Position) - 1))
 
             With DataSet.Tables(0)
                 ' A row with Categoria 0 uses colour index 0.
@@ -112,7 +112,11 @@ Namespace Reports
             ' The mark is placed from the page edge, not the margin. Only 20 of its 40 units lie
             ' on the page.
             Rectangle = New Rectangle(e.PageBounds.Right - 20, Top, 40, Height)
-            e.Graphics.FillRectangle(New SolidBrush(Color.FromArgb(255, Sistema.Tiles(Cor).R, Sistema.Tiles(Cor).G, Sistema.Tiles(Cor).B)), Rectangle)
+            Using Pincel As New SolidBrush(Color.FromArgb(255, Sistema.Tiles(Cor).R, Sistema.Tiles(Cor).G, Sistema.Tiles(Cor).B))
+                e.Graphics.FillRectangle(Pincel, Rectangle)
+            End Using
+            Fonte1.Dispose()
+            Fonte2.Dispose()
         End Sub
 
         Private Sub Imprimir_Categoria(ByVal e As System.Drawing.Printing.PrintPageEventArgs)
@@ -125,7 +129,9 @@ Namespace Reports
                     ' and wraps back to the top.
                     If Position > POSITION_MAX Then Position = 1
 
-                    e.Graphics.DrawString(CategoriaAtual, New Font("Arial", 12, FontStyle.Bold), Brushes.Black, e.MarginBounds.Left, Y)
+                    Using Fonte As New Font("Arial", 12, FontStyle.Bold)
+                        e.Graphics.DrawString(CategoriaAtual, Fonte, Brushes.Black, e.MarginBounds.Left, Y)
+                    End Using
                     Y += 22
 
                     e.Graphics.DrawLine(Pens.Black, e.MarginBounds.Left, Y, e.MarginBounds.Right, Y)
@@ -138,9 +144,11 @@ Namespace Reports
         End Sub
 
         Private Sub Imprimir_SubCabecalho(ByVal e As System.Drawing.Printing.PrintPageEventArgs)
-            e.Graphics.DrawString(My.Resources.Language.NOME.ToUpper, CType(Fonte_Bold, Font), New SolidBrush(Text_Color), e.MarginBounds.Left, Y)
-            Sistema.Functions.DrawStringRightAligned(e.Graphics, My.Resources.Language.DATA_NASCIMENTO.ToUpper, Fonte_Bold, New SolidBrush(Text_Color), _
-                e.MarginBounds.Right, Y)
+            Using Pincel As New SolidBrush(Text_Color)
+                e.Graphics.DrawString(My.Resources.Language.NOME.ToUpper, CType(Fonte_Bold, Font), Pincel, e.MarginBounds.Left, Y)
+                Sistema.Functions.DrawStringRightAligned(e.Graphics, My.Resources.Language.DATA_NASCIMENTO.ToUpper, Fonte_Bold, Pincel, _
+                    e.MarginBounds.Right, Y)
+            End Using
             Y += 18
 
             e.Graphics.DrawLine(Pens.Black, e.MarginBounds.Left, Y, e.MarginBounds.Right, Y)
@@ -191,8 +199,10 @@ Namespace Reports
                 End If
 
                 If (.Rows(CInt(RegistroAtual))("CNPJCPF") <> String.Empty) Or (.Rows(CInt(RegistroAtual))("IERG") <> String.Empty) Then
-                    e.Graphics.FillRectangle(New SolidBrush(Background_Color), _
-                        New Rectangle(e.MarginBounds.Left, CInt(Y - 2), e.MarginBounds.Width, 20))
+                    Using Fundo As New SolidBrush(Background_Color)
+                        e.Graphics.FillRectangle(Fundo, _
+                            New Rectangle(e.MarginBounds.Left, CInt(Y - 2), e.MarginBounds.Width, 20))
+                    End Using
 
                     e.Graphics.DrawString(IIf(CNPJCPF = True, "CNPJ/CPF: ", My.Resources.Language.CNPJCPF_GERAL & ": ") & .Rows(CInt(RegistroAtual))("CNPJCPF"), CType(Fonte_Italic, Font), Brushes.Black, New RectangleF(e.MarginBounds.Left, Y, 300, 15))
                     ' With a CNPJ/CPF present, IE/RG moves to a second column 310 units in.
@@ -301,7 +311,9 @@ Namespace Reports
                     Formatacao.Trimming = StringTrimming.EllipsisCharacter
 
                     If Background = True Then
-                        e.Graphics.FillRectangle(New SolidBrush(Background_Color), New Rectangle(e.MarginBounds.Left, CInt(Y - 2), e.MarginBounds.Width, Height))
+                        Using Fundo As New SolidBrush(Background_Color)
+                            e.Graphics.FillRectangle(Fundo, New Rectangle(e.MarginBounds.Left, CInt(Y - 2), e.MarginBounds.Width, Height))
+                        End Using
                         Background = False
                     Else
                         Background = True
