@@ -121,13 +121,18 @@ Namespace Reports
                 ' the margin top.
                 t = e.MarginBounds.Top + h * (InStr(alpha, LetraAtual) - 1)
                 e.Graphics.FillRectangle(brush, New Rectangle(e.PageBounds.Right - 40, t, 40, h))
-                e.Graphics.DrawString(LetraAtual, New Font("Tahoma", 16, FontStyle.Bold), Brushes.White, e.PageBounds.Right - 31, t + (h / 2) - 13)
+                Using fonteLetra As New Font("Tahoma", 16, FontStyle.Bold)
+                    e.Graphics.DrawString(LetraAtual, fonteLetra, Brushes.White, e.PageBounds.Right - 31, t + (h / 2) - 13)
+                End Using
             End If
+            brush.Dispose()
 
             ' Headings at Top + 80 and the rule at Top + 97 sit just above the Y = Top + 100 set
             ' by PrintPage.
-            e.Graphics.DrawString(My.Resources.Language.NOME.ToUpper, Fonte_Bold, New SolidBrush(Text_Color), e.MarginBounds.Left, e.MarginBounds.Top + 80)
-            Sistema.Functions.DrawStringRightAligned(e.Graphics, My.Resources.Language.CATEGORIA.ToUpper, Fonte_Bold, New SolidBrush(Text_Color), e.MarginBounds.Right, e.MarginBounds.Top + 80)
+            Using textBrush As New SolidBrush(Text_Color)
+                e.Graphics.DrawString(My.Resources.Language.NOME.ToUpper, Fonte_Bold, textBrush, e.MarginBounds.Left, e.MarginBounds.Top + 80)
+                Sistema.Functions.DrawStringRightAligned(e.Graphics, My.Resources.Language.CATEGORIA.ToUpper, Fonte_Bold, textBrush, e.MarginBounds.Right, e.MarginBounds.Top + 80)
+            End Using
             e.Graphics.DrawLine(Pens.Black, e.MarginBounds.Left, e.MarginBounds.Top + 97, e.MarginBounds.Right, e.MarginBounds.Top + 97)
 
         End Sub
@@ -305,7 +310,9 @@ Namespace Reports
                     'ATUALIZA A CONTAGEM DO BACKGROUND
                     If Background Then
                         ' Shading alternates row by row and carries across a page break.
-                        e.Graphics.FillRectangle(New SolidBrush(Background_Color), New Rectangle(e.MarginBounds.Left, Y - 2, e.MarginBounds.Width, bounds))
+                        Using bgBrush As New SolidBrush(Background_Color)
+                            e.Graphics.FillRectangle(bgBrush, New Rectangle(e.MarginBounds.Left, Y - 2, e.MarginBounds.Width, bounds))
+                        End Using
                         Background = False
                     Else
                         Background = True
@@ -325,6 +332,7 @@ Namespace Reports
                     ' right-aligned.
                     st.Alignment = StringAlignment.Far
                     e.Graphics.DrawString(.Rows(RegistroAtual)("Email"), Fonte_Small, Brushes.Black, New RectangleF(e.MarginBounds.Left + telefone_nome_total + telefone_numero_total + 100, Y + 2, telefone_email_total, 100), st)
+                    st.Dispose()
 
                     'ATUALIZA A POSIÇÃO DO CABEÇALHO E O REGISTRO ATUAL
                     Y = Y + bounds
@@ -337,7 +345,7 @@ Namespace Reports
                 If RegistroAtual < .Rows.Count Then
 
                     'A LETRA DO CONTATO SEGUINTE É IGUAL A LETRA DO CONTATO ANTERIOR?
-                    If Strings.Left(.Rows(RegistroAtual)("Contatos.Nome"), 1).ToUpper = LetraAtual Then
+                    If IIf(.Rows(RegistroAtual)("Letra"), Strings.Left(.Rows(RegistroAtual)("Contatos.Nome"), 1).ToUpper, "*") = LetraAtual Then
                         ' Same letter: a 20-unit gap and the next contact on this page.
                         Y = Y + 20
                         Fase = eFase.CONTATO
