@@ -234,7 +234,9 @@ Public Class Selecionados : Inherits Relatorio
 
 				' Pinta o fundo e escreve os registros
 				If Background Then
-					e.Graphics.FillRectangle(New SolidBrush(Background_Color), New Rectangle(e.MarginBounds.Left, Y - 2, e.MarginBounds.Width, AlturaLinha))
+					Using Pincel As New SolidBrush(Background_Color)
+						e.Graphics.FillRectangle(Pincel, New Rectangle(e.MarginBounds.Left, Y - 2, e.MarginBounds.Width, AlturaLinha))
+					End Using
 					Background = False
 				Else
 					Background = True
