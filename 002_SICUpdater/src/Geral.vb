@@ -74,10 +74,10 @@ Module Geral
 
     ''' <summary>
     ''' Recurses through every child control and looks each one up by its Name in the form's single
-    ''' resource manager.
+    ''' resource manager; a form itself is looked up under the reserved "$this" key.
     ''' </summary>
     Private Sub ApplyResources(ByRef Parent As Control, ByRef Resources As System.ComponentModel.ComponentResourceManager)
-        Resources.ApplyResources(Parent, Parent.Name)
+        Resources.ApplyResources(Parent, If(TypeOf Parent Is Form, "$this", Parent.Name))
 
         For Each Ctl As Control In Parent.Controls
             ApplyResources(Ctl, Resources)
