@@ -673,7 +673,7 @@ Public Class Contatos
 
                 ' Phone entries are grouped by Nome and counted. Access TOP also returns ties, so
                 ' more than ten rows can come back.
-                _Database.CommandText = "SELECT TOP 10 Nome, COUNT(Nome) AS Quantidade FROM ContatosTelefones GROUP BY Nome ORDER BY COUNT(Nome)"
+                _Database.CommandText = "SELECT TOP 10 Nome, COUNT(Nome) AS Quantidade FROM ContatosTelefones GROUP BY Nome ORDER BY COUNT(Nome) DESC"
                 Return _Database.Execute
 
             Catch
