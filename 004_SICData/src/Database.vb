@@ -95,6 +95,8 @@ Public Class Database
             Return DS
         Catch
             Throw
+        Finally
+            Connection.Close()
         End Try
     End Function
     Public Sub Execute(ByRef DataSet As DataSet)
@@ -109,14 +111,19 @@ Public Class Database
             Connection.Close()
         Catch
             Throw
+        Finally
+            Connection.Close()
         End Try
     End Sub
     Public Overridable Function ExecuteNonQuery() As Integer
         Try
             If Geral.AutoCommit Then
                 If Connection.State = ConnectionState.Closed Then Connection.Open()
-                ExecuteNonQuery = Command.ExecuteNonQuery()
-                Connection.Close()
+                Try
+                    ExecuteNonQuery = Command.ExecuteNonQuery()
+                Finally
+                    Connection.Close()
+                End Try
             Else
                 Geral.TransactionDatabase.Command = Command
 
