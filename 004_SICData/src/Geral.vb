@@ -80,7 +80,7 @@ Public Module Geral
     Public Sub CancelTransaction()
         On Error Resume Next
 
-        _AutoCommit = False
+        _AutoCommit = True
         _TransactionDatabase.Connection.Close()
     End Sub
 
