@@ -139,8 +139,9 @@ Public Class Geral
 
     Public Function CNPJ_Correto(ByVal Valor As String) As Boolean
         Valor = Somente_Numeros(Valor)
-        ' The base is the first 12 digits and the check pair the last 2, with no left padding
-        ' first, so a full 14-digit value is assumed.
+        ' The value is left-padded to 14 digits, then the base is the first 12 digits and the
+        ' check pair the last 2.
+        Valor = Right(StrDup(14, "0") & Valor, 14)
         If Right(Valor, 2) = CNPJ_Digito(Left(Valor, 12)) Then
             CNPJ_Correto = True
         Else
@@ -159,6 +160,7 @@ Public Class Geral
 
     Public Function CPF_Correto(ByVal Valor As String) As Boolean
         Valor = Somente_Numeros(Valor)
+        Valor = Right(StrDup(11, "0") & Valor, 11)
         If Right(Valor, 2) = CPF_Digito(Left(Valor, 9)) Then
             CPF_Correto = True
         Else
