@@ -234,12 +234,17 @@ Public MustInherit Class Relatorios
                 LarguraBarra = e.MarginBounds.Height / Items.Length
                 Restante = e.MarginBounds.Top + (LarguraBarra * (InStr(Items, Me.LetraAtual) - 1))
                 e.Graphics.FillRectangle(Background, New Rectangle(e.PageBounds.Right - Relatorios.LARGURA_RECTANGLE, Restante, Relatorios.LARGURA_RECTANGLE, LarguraBarra))
-                e.Graphics.DrawString(Me.LetraAtual, New Font("Tahoma", 16, FontStyle.Bold), Brushes.White, e.PageBounds.Right - 31, Restante + (LarguraBarra / 2) - 13)
+                Using Fonte As New Font("Tahoma", 16, FontStyle.Bold)
+                    e.Graphics.DrawString(Me.LetraAtual, Fonte, Brushes.White, e.PageBounds.Right - 31, Restante + (LarguraBarra / 2) - 13)
+                End Using
             End If
+            Background.Dispose()
 
-            e.Graphics.DrawString(My.Resources.Strings.NOME.ToUpper, Fonte_Bold, New SolidBrush(Me.Text_Color), e.MarginBounds.Left, e.MarginBounds.Top + 80)
-            Sistema.Functions.DrawStringRightAligned(e.Graphics, My.Resources.Strings.DATA_NASCIMENTO.ToUpper, Fonte_Bold, New SolidBrush(Me.Text_Color), e.MarginBounds.Right - 200, e.MarginBounds.Top + 80)
-            Sistema.Functions.DrawStringRightAligned(e.Graphics, My.Resources.Strings.CATEGORIA.ToUpper, Fonte_Bold, New SolidBrush(Me.Text_Color), e.MarginBounds.Right, e.MarginBounds.Top + 80)
+            Using Pincel As New SolidBrush(Me.Text_Color)
+                e.Graphics.DrawString(My.Resources.Strings.NOME.ToUpper, Fonte_Bold, Pincel, e.MarginBounds.Left, e.MarginBounds.Top + 80)
+                Sistema.Functions.DrawStringRightAligned(e.Graphics, My.Resources.Strings.DATA_NASCIMENTO.ToUpper, Fonte_Bold, Pincel, e.MarginBounds.Right - 200, e.MarginBounds.Top + 80)
+                Sistema.Functions.DrawStringRightAligned(e.Graphics, My.Resources.Strings.CATEGORIA.ToUpper, Fonte_Bold, Pincel, e.MarginBounds.Right, e.MarginBounds.Top + 80)
+            End Using
             e.Graphics.DrawLine(Pens.Black, e.MarginBounds.Left, e.MarginBounds.Top + 97, e.MarginBounds.Right, e.MarginBounds.Top + 97)
             Fase = eFase.CONTATO
         End Sub
@@ -298,7 +303,9 @@ Public MustInherit Class Relatorios
                 End If
 
                 If .Rows(Me.RegistroAtual).Item("CNPJCPF") <> String.Empty Or .Rows(Me.RegistroAtual).Item("IERG") <> String.Empty Then
-                    e.Graphics.FillRectangle(New SolidBrush(Me.Background_Color), New Rectangle(e.MarginBounds.Left, Y - 2, e.MarginBounds.Width, 20))
+                    Using Fundo As New SolidBrush(Me.Background_Color)
+                        e.Graphics.FillRectangle(Fundo, New Rectangle(e.MarginBounds.Left, Y - 2, e.MarginBounds.Width, 20))
+                    End Using
                     ' The CNPJCPF and IERG flags choose between the literal labels and the generic
                     ' labels from resources.
                     e.Graphics.DrawString(IIf(Me.CNPJCPF, "CNPJ/CPF: ", My.Resources.Strings.CNPJCPF_GERAL & ": ") & .Rows(Me.RegistroAtual).Item("CNPJCPF"), Me.Fonte_Italic, Brushes.Black, New RectangleF(e.MarginBounds.Left, Y, 300, 15))
@@ -401,7 +408,9 @@ Public MustInherit Class Relatorios
                     ' Imprimir_Contato set Background to True, so the first phone row under each
                     ' name is shaded and the rows after it alternate.
                     If Me.Background Then
-                        e.Graphics.FillRectangle(New SolidBrush(Me.Background_Color), (New Rectangle(e.MarginBounds.Left, Y - 2, e.MarginBounds.Width, 20)))
+                        Using Fundo As New SolidBrush(Me.Background_Color)
+                            e.Graphics.FillRectangle(Fundo, (New Rectangle(e.MarginBounds.Left, Y - 2, e.MarginBounds.Width, 20)))
+                        End Using
                         Me.Background = False
                     Else
                         Me.Background = True
@@ -425,6 +434,7 @@ Public MustInherit Class Relatorios
                     e.Graphics.DrawString(.Rows(Me.RegistroAtual).Item("ContatosTelefones.Nome"), Me.Fonte_Small, Brushes.Black, New RectangleF(e.MarginBounds.Left + 60, Y + 3, 180, 20), StringFormat)
                     e.Graphics.DrawString(.Rows(Me.RegistroAtual).Item("Telefone"), Me.Fonte_Small, Brushes.Black, New RectangleF(e.MarginBounds.Left + 240, Y + 3, 170, 20), StringFormat)
                     e.Graphics.DrawString(.Rows(Me.RegistroAtual).Item("Email"), Me.Fonte_Small, Brushes.Black, e.MarginBounds.Left + 410, Y + 2)
+                    StringFormat.Dispose()
                     Y = Y + 20
                     Me.RegistroAtual = Me.RegistroAtual + 1
                 End While
@@ -601,10 +611,13 @@ Public MustInherit Class Relatorios
                     Cor = CType(.Rows(Me.RegistroAtual).Item("Cor"), Categoria.eCor)
                 End If
 
-                e.Graphics.FillRectangle(New SolidBrush(Sistema.Tiles(Cor)), New Rectangle(e.PageBounds.Right - 20, Restante, Relatorios.LARGURA_RECTANGLE, LarguraBarra))
+                Using Fundo As New SolidBrush(Sistema.Tiles(Cor))
+                    e.Graphics.FillRectangle(Fundo, New Rectangle(e.PageBounds.Right - 20, Restante, Relatorios.LARGURA_RECTANGLE, LarguraBarra))
+                End Using
             End With
-
-
+            Font_Italic.Dispose()
+            Font.Dispose()
+            Background.Dispose()
         End Sub
 
         ''' <summary>
@@ -618,15 +631,19 @@ Public MustInherit Class Relatorios
                     ' Position starts at 0 in BeginPrint, so the first category takes slot 1.
                     Me.Position = Me.Position + 1
                     If Me.Position > Relatorios.ByCategorias.POSITION_MAX Then Me.Position = 1
-                    e.Graphics.DrawString(Me.CategoriaAtual, New Font("Arial", 12, FontStyle.Bold), Brushes.Black, e.MarginBounds.Left, Y)
+                    Using Fonte As New Font("Arial", 12, FontStyle.Bold)
+                        e.Graphics.DrawString(Me.CategoriaAtual, Fonte, Brushes.Black, e.MarginBounds.Left, Y)
+                    End Using
                     Y = Y + 22
                     e.Graphics.DrawLine(Pens.Black, e.MarginBounds.Left, Y, e.MarginBounds.Right, Y)
                     Y = Y + 2
                 End If
             End With
             Me.Imprimir_Borda(e)
-            e.Graphics.DrawString(My.Resources.Strings.NOME.ToUpper, Fonte_Bold, New SolidBrush(Me.Text_Color), e.MarginBounds.Left, Y)
-            Sistema.Functions.DrawStringRightAligned(e.Graphics, My.Resources.Strings.DATA_NASCIMENTO.ToUpper, Fonte_Bold, New SolidBrush(Me.Text_Color), e.MarginBounds.Right, Y)
+            Using Pincel As New SolidBrush(Me.Text_Color)
+                e.Graphics.DrawString(My.Resources.Strings.NOME.ToUpper, Fonte_Bold, Pincel, e.MarginBounds.Left, Y)
+                Sistema.Functions.DrawStringRightAligned(e.Graphics, My.Resources.Strings.DATA_NASCIMENTO.ToUpper, Fonte_Bold, Pincel, e.MarginBounds.Right, Y)
+            End Using
             Y = Y + 18
             e.Graphics.DrawLine(Pens.Black, e.MarginBounds.Left, Y, e.MarginBounds.Right, Y)
             Y = Y + 2
@@ -674,7 +691,9 @@ Public MustInherit Class Relatorios
                 End If
 
                 If .Rows(Me.RegistroAtual).Item("CNPJCPF") <> String.Empty Or .Rows(Me.RegistroAtual).Item("IERG") <> String.Empty Then
-                    e.Graphics.FillRectangle(New SolidBrush(Me.Background_Color), New Rectangle(e.MarginBounds.Left, Y - 2, e.MarginBounds.Width, 20))
+                    Using Fundo As New SolidBrush(Me.Background_Color)
+                        e.Graphics.FillRectangle(Fundo, New Rectangle(e.MarginBounds.Left, Y - 2, e.MarginBounds.Width, 20))
+                    End Using
                     e.Graphics.DrawString(IIf(Me.CNPJCPF, "CNPJ/CPF: ", My.Resources.Strings.CNPJCPF_GERAL & ": ") & .Rows(Me.RegistroAtual).Item("CNPJCPF"), Me.Fonte_Italic, Brushes.Black, New RectangleF(e.MarginBounds.Left, Y, 300, 15))
                     If .Rows(Me.RegistroAtual).Item("CNPJCPF") <> String.Empty Then
 
@@ -753,7 +772,9 @@ Public MustInherit Class Relatorios
                     End If
 
                     If Me.Background Then
-                        e.Graphics.FillRectangle(New SolidBrush(Me.Background_Color), (New Rectangle(e.MarginBounds.Left, Y - 2, e.MarginBounds.Width, 20)))
+                        Using Fundo As New SolidBrush(Me.Background_Color)
+                            e.Graphics.FillRectangle(Fundo, (New Rectangle(e.MarginBounds.Left, Y - 2, e.MarginBounds.Width, 20)))
+                        End Using
                         Me.Background = False
                     Else
                         Me.Background = True
@@ -773,6 +794,7 @@ Public MustInherit Class Relatorios
                     e.Graphics.DrawString(.Rows(Me.RegistroAtual).Item("ContatosTelefones.Nome"), Me.Fonte_Small, Brushes.Black, New RectangleF(e.MarginBounds.Left + 60, Y + 3, 180, 20), StringFormat)
                     e.Graphics.DrawString(.Rows(Me.RegistroAtual).Item("Telefone"), Me.Fonte_Small, Brushes.Black, New RectangleF(e.MarginBounds.Left + 240, Y + 3, 170, 20), StringFormat)
                     e.Graphics.DrawString(.Rows(Me.RegistroAtual).Item("Email"), Me.Fonte_Small, Brushes.Black, e.MarginBounds.Left + 410, Y + 2)
+                    StringFormat.Dispose()
                     Y = Y + 20
                     Me.RegistroAtual = Me.RegistroAtual + 1
                 End While
@@ -915,6 +937,9 @@ Public MustInherit Class Relatorios
                 Sistema.Functions.DrawStringCenterAligned(e.Graphics, Format(Mes, "00"), Font_Italic, Brushes.White, e.PageBounds.Right - 38, e.PageBounds.Right, Restante + (LarguraBarra / 2) - 15)
                 Sistema.Functions.DrawStringCenterAligned(e.Graphics, Left(MonthName(Mes, True).ToUpper, 3), Font, Brushes.White, e.PageBounds.Right - 38, e.PageBounds.Right, Restante + (LarguraBarra / 2) + 2)
             End If
+            Font_Italic.Dispose()
+            Font.Dispose()
+            Background.Dispose()
             Me.Fase = eFase.MES
         End Sub
 
@@ -924,15 +949,19 @@ Public MustInherit Class Relatorios
                 ' that continues the same month, the title is not repeated.
                 If Me.MesAtual <> Month(.Rows(Me.RegistroAtual).Item("DataNascimento")) Then
                     Me.MesAtual = Month(.Rows(Me.RegistroAtual).Item("DataNascimento"))
-                    e.Graphics.DrawString(Sistema.Functions.Mes(Me.MesAtual), New Font("Arial", 12, FontStyle.Bold), Brushes.Black, e.MarginBounds.Left, Y)
+                    Using Fonte As New Font("Arial", 12, FontStyle.Bold)
+                        e.Graphics.DrawString(Sistema.Functions.Mes(Me.MesAtual), Fonte, Brushes.Black, e.MarginBounds.Left, Y)
+                    End Using
                     Y = Y + 22
                     e.Graphics.DrawLine(Pens.Black, e.MarginBounds.Left, Y, e.MarginBounds.Right, Y)
                     Y = Y + 2
                 End If
             End With
-            e.Graphics.DrawString(My.Resources.Strings.NOME.ToUpper, Fonte_Bold, New SolidBrush(Me.Text_Color), e.MarginBounds.Left, Y)
-            Sistema.Functions.DrawStringRightAligned(e.Graphics, My.Resources.Strings.DATA_NASCIMENTO.ToUpper, Fonte_Bold, New SolidBrush(Me.Text_Color), e.MarginBounds.Right - 200, Y)
-            Sistema.Functions.DrawStringRightAligned(e.Graphics, My.Resources.Strings.CATEGORIA.ToUpper, Fonte_Bold, New SolidBrush(Me.Text_Color), e.MarginBounds.Right, Y)
+            Using Pincel As New SolidBrush(Me.Text_Color)
+                e.Graphics.DrawString(My.Resources.Strings.NOME.ToUpper, Fonte_Bold, Pincel, e.MarginBounds.Left, Y)
+                Sistema.Functions.DrawStringRightAligned(e.Graphics, My.Resources.Strings.DATA_NASCIMENTO.ToUpper, Fonte_Bold, Pincel, e.MarginBounds.Right - 200, Y)
+                Sistema.Functions.DrawStringRightAligned(e.Graphics, My.Resources.Strings.CATEGORIA.ToUpper, Fonte_Bold, Pincel, e.MarginBounds.Right, Y)
+            End Using
             Y = Y + 18
             e.Graphics.DrawLine(Pens.Black, e.MarginBounds.Left, Y, e.MarginBounds.Right, Y)
             Y = Y + 2
@@ -973,7 +1002,9 @@ Public MustInherit Class Relatorios
                 End If
 
                 If .Rows(Me.RegistroAtual).Item("CNPJCPF") <> String.Empty Or .Rows(Me.RegistroAtual).Item("IERG") <> String.Empty Then
-                    e.Graphics.FillRectangle(New SolidBrush(Me.Background_Color), New Rectangle(e.MarginBounds.Left, Y - 2, e.MarginBounds.Width, 20))
+                    Using Fundo As New SolidBrush(Me.Background_Color)
+                        e.Graphics.FillRectangle(Fundo, New Rectangle(e.MarginBounds.Left, Y - 2, e.MarginBounds.Width, 20))
+                    End Using
                     e.Graphics.DrawString(IIf(Me.CNPJCPF, "CNPJ/CPF: ", My.Resources.Strings.CNPJCPF_GERAL & ": ") & .Rows(Me.RegistroAtual).Item("CNPJCPF"), Me.Fonte_Italic, Brushes.Black, New RectangleF(e.MarginBounds.Left, Y, 300, 15))
                     If .Rows(Me.RegistroAtual).Item("CNPJCPF") <> String.Empty Then
 
@@ -1047,7 +1078,9 @@ Public MustInherit Class Relatorios
 
 
                     If Me.Background Then
-                        e.Graphics.FillRectangle(New SolidBrush(Me.Background_Color), (New Rectangle(e.MarginBounds.Left, Y - 2, e.MarginBounds.Width, 20)))
+                        Using Fundo As New SolidBrush(Me.Background_Color)
+                            e.Graphics.FillRectangle(Fundo, (New Rectangle(e.MarginBounds.Left, Y - 2, e.MarginBounds.Width, 20)))
+                        End Using
                         Me.Background = False
                     Else
                         Me.Background = True
@@ -1067,6 +1100,7 @@ Public MustInherit Class Relatorios
                     e.Graphics.DrawString(.Rows(Me.RegistroAtual).Item("ContatosTelefones.Nome"), Me.Fonte_Small, Brushes.Black, New RectangleF(e.MarginBounds.Left + 60, Y + 2, 180, 20), StringFormat)
                     e.Graphics.DrawString(.Rows(Me.RegistroAtual).Item("Telefone"), Me.Fonte_Small, Brushes.Black, New RectangleF(e.MarginBounds.Left + 240, Y + 2, 170, 20), StringFormat)
                     e.Graphics.DrawString(.Rows(Me.RegistroAtual).Item("Email"), Me.Fonte_Small, Brushes.Black, e.MarginBounds.Left + 410, Y + 1)
+                    StringFormat.Dispose()
                     Y = Y + 20
                     Me.RegistroAtual = Me.RegistroAtual + 1
                 End While
@@ -1179,9 +1213,11 @@ Public MustInherit Class Relatorios
             e.Graphics.DrawString("AlreTia PRO 2014.3.2", Fonte_Cabecalho, Brushes.Black, e.MarginBounds.Left + 70, e.MarginBounds.Top + 32)
             Sistema.Functions.DrawStringRightAligned(e.Graphics, My.Resources.Strings.PAGINA & " " & Format(Me.Pagina, "00"), Fonte_Cabecalho, Brushes.Black, e.MarginBounds.Right, e.MarginBounds.Top + 8)
             Sistema.Functions.DrawStringRightAligned(e.Graphics, FormatDateTime(Date.Now, DateFormat.ShortDate) & " " & FormatDateTime(Date.Now, DateFormat.LongTime), Fonte_Cabecalho, Brushes.Black, e.MarginBounds.Right, e.MarginBounds.Top + 32)
-            e.Graphics.DrawString(My.Resources.Strings.NOME.ToUpper, Fonte_Bold, New SolidBrush(Me.Text_Color), e.MarginBounds.Left, e.MarginBounds.Top + 80)
-            Sistema.Functions.DrawStringRightAligned(e.Graphics, My.Resources.Strings.DATA_NASCIMENTO.ToUpper, Fonte_Bold, New SolidBrush(Me.Text_Color), e.MarginBounds.Right - 200, e.MarginBounds.Top + 80)
-            Sistema.Functions.DrawStringRightAligned(e.Graphics, My.Resources.Strings.CATEGORIA.ToUpper, Fonte_Bold, New SolidBrush(Me.Text_Color), e.MarginBounds.Right, e.MarginBounds.Top + 80)
+            Using Pincel As New SolidBrush(Me.Text_Color)
+                e.Graphics.DrawString(My.Resources.Strings.NOME.ToUpper, Fonte_Bold, Pincel, e.MarginBounds.Left, e.MarginBounds.Top + 80)
+                Sistema.Functions.DrawStringRightAligned(e.Graphics, My.Resources.Strings.DATA_NASCIMENTO.ToUpper, Fonte_Bold, Pincel, e.MarginBounds.Right - 200, e.MarginBounds.Top + 80)
+                Sistema.Functions.DrawStringRightAligned(e.Graphics, My.Resources.Strings.CATEGORIA.ToUpper, Fonte_Bold, Pincel, e.MarginBounds.Right, e.MarginBounds.Top + 80)
+            End Using
             e.Graphics.DrawLine(Pens.Black, e.MarginBounds.Left, e.MarginBounds.Top + 97, e.MarginBounds.Right, e.MarginBounds.Top + 97)
         End Sub
 
@@ -1221,7 +1257,9 @@ Public MustInherit Class Relatorios
                 End If
 
                 If .Rows(Me.RegistroAtual).Item("CNPJCPF") <> String.Empty Or .Rows(Me.RegistroAtual).Item("IERG") <> String.Empty Then
-                    e.Graphics.FillRectangle(New SolidBrush(Me.Background_Color), New Rectangle(e.MarginBounds.Left, Y - 2, e.MarginBounds.Width, 20))
+                    Using Fundo As New SolidBrush(Me.Background_Color)
+                        e.Graphics.FillRectangle(Fundo, New Rectangle(e.MarginBounds.Left, Y - 2, e.MarginBounds.Width, 20))
+                    End Using
                     e.Graphics.DrawString(IIf(Me.CNPJCPF, "CNPJ/CPF: ", My.Resources.Strings.CNPJCPF_GERAL & ": ") & .Rows(Me.RegistroAtual).Item("CNPJCPF"), Me.Fonte_Italic, Brushes.Black, New RectangleF(e.MarginBounds.Left, Y, 300, 15))
                     If .Rows(Me.RegistroAtual).Item("CNPJCPF") <> String.Empty Then
 
@@ -1265,7 +1303,9 @@ Public MustInherit Class Relatorios
 
                     ' Note lines share the same shading alternation as the phone rows.
                     If Me.Background Then
-                        e.Graphics.FillRectangle(New SolidBrush(Me.Background_Color), (New Rectangle(e.MarginBounds.Left, Y - 2, e.MarginBounds.Width, 20)))
+                        Using Fundo As New SolidBrush(Me.Background_Color)
+                            e.Graphics.FillRectangle(Fundo, (New Rectangle(e.MarginBounds.Left, Y - 2, e.MarginBounds.Width, 20)))
+                        End Using
                         Me.Background = False
                     Else
                         Me.Background = True
@@ -1305,7 +1345,9 @@ Public MustInherit Class Relatorios
 
 
                     If Me.Background Then
-                        e.Graphics.FillRectangle(New SolidBrush(Me.Background_Color), (New Rectangle(e.MarginBounds.Left, Y - 2, e.MarginBounds.Width, 20)))
+                        Using Fundo As New SolidBrush(Me.Background_Color)
+                            e.Graphics.FillRectangle(Fundo, (New Rectangle(e.MarginBounds.Left, Y - 2, e.MarginBounds.Width, 20)))
+                        End Using
                         Me.Background = False
                     Else
                         Me.Background = True
@@ -1325,6 +1367,7 @@ Public MustInherit Class Relatorios
                     e.Graphics.DrawString(.Rows(Me.RegistroAtual).Item("ContatosTelefones.Nome"), Me.Fonte_Small, Brushes.Black, New RectangleF(e.MarginBounds.Left + 60, Y + 3, 180, 20), StringFormat)
                     e.Graphics.DrawString(.Rows(Me.RegistroAtual).Item("Telefone"), Me.Fonte_Small, Brushes.Black, New RectangleF(e.MarginBounds.Left + 240, Y + 3, 170, 20), StringFormat)
                     e.Graphics.DrawString(.Rows(Me.RegistroAtual).Item("Email"), Me.Fonte_Small, Brushes.Black, e.MarginBounds.Left + 410, Y + 2)
+                    StringFormat.Dispose()
                     Y = Y + 20
                     Me.RegistroAtual = Me.RegistroAtual + 1
                 End While
@@ -1390,11 +1433,13 @@ Public MustInherit Class Relatorios
             e.Graphics.DrawString("AlreTia PRO 2014.3.2", Fonte_Cabecalho, Brushes.Black, e.MarginBounds.Left + 70, e.MarginBounds.Top + 32)
             Sistema.Functions.DrawStringRightAligned(e.Graphics, My.Resources.Strings.PAGINA & " " & Format(Me.Pagina, "00"), Fonte_Cabecalho, Brushes.Black, e.MarginBounds.Right, e.MarginBounds.Top + 8)
             Sistema.Functions.DrawStringRightAligned(e.Graphics, FormatDateTime(Date.Now, DateFormat.ShortDate) & " " & FormatDateTime(Date.Now, DateFormat.LongTime), Fonte_Cabecalho, Brushes.Black, e.MarginBounds.Right, e.MarginBounds.Top + 32)
-            e.Graphics.DrawString(My.Resources.Strings.CODIGO.ToUpper, Fonte_Bold, New SolidBrush(Me.Text_Color), e.MarginBounds.Left, e.MarginBounds.Top + 80)
-            e.Graphics.DrawString(My.Resources.Strings.DESCRICAO.ToUpper, Fonte_Bold, New SolidBrush(Me.Text_Color), e.MarginBounds.Left + 80, e.MarginBounds.Top + 80)
-            e.Graphics.DrawString(My.Resources.Strings.COR.ToUpper, Fonte_Bold, New SolidBrush(Me.Text_Color), e.MarginBounds.Right - 260, e.MarginBounds.Top + 80)
-            e.Graphics.DrawString(My.Resources.Strings.STATUS.ToUpper, Fonte_Bold, New SolidBrush(Me.Text_Color), e.MarginBounds.Right - 160, e.MarginBounds.Top + 80)
-            Sistema.Functions.DrawStringRightAligned(e.Graphics, My.Resources.Strings.CONTATOS.ToUpper, Fonte_Bold, New SolidBrush(Me.Text_Color), e.MarginBounds.Right, e.MarginBounds.Top + 80)
+            Using Pincel As New SolidBrush(Me.Text_Color)
+                e.Graphics.DrawString(My.Resources.Strings.CODIGO.ToUpper, Fonte_Bold, Pincel, e.MarginBounds.Left, e.MarginBounds.Top + 80)
+                e.Graphics.DrawString(My.Resources.Strings.DESCRICAO.ToUpper, Fonte_Bold, Pincel, e.MarginBounds.Left + 80, e.MarginBounds.Top + 80)
+                e.Graphics.DrawString(My.Resources.Strings.COR.ToUpper, Fonte_Bold, Pincel, e.MarginBounds.Right - 260, e.MarginBounds.Top + 80)
+                e.Graphics.DrawString(My.Resources.Strings.STATUS.ToUpper, Fonte_Bold, Pincel, e.MarginBounds.Right - 160, e.MarginBounds.Top + 80)
+                Sistema.Functions.DrawStringRightAligned(e.Graphics, My.Resources.Strings.CONTATOS.ToUpper, Fonte_Bold, Pincel, e.MarginBounds.Right, e.MarginBounds.Top + 80)
+            End Using
             e.Graphics.DrawLine(Pens.Black, e.MarginBounds.Left, e.MarginBounds.Top + 98, e.MarginBounds.Right, e.MarginBounds.Top + 98)
         End Sub
 
