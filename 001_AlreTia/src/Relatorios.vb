@@ -308,11 +308,10 @@ Public MustInherit Class Relatorios
                     End Using
                     ' The CNPJCPF and IERG flags choose between the literal labels and the generic
                     ' labels from resources.
-                    e.Graphics.DrawString(IIf(Me.CNPJCPF, "CNPJ/CPF: ", My.Resources.Strings.CNPJCPF_GERAL & ": ") & .Rows(Me.RegistroAtual).Item("CNPJCPF"), Me.Fonte_Italic, Brushes.Black, New RectangleF(e.MarginBounds.Left, Y, 300, 15))
-                    ' IE/RG goes in a second column 310 from the left only when CNPJ/CPF has a
-                    ' value.
+                    ' CNPJ/CPF is drawn only when it has a value, and IE/RG then goes in a second
+                    ' column 310 from the left.
                     If .Rows(Me.RegistroAtual).Item("CNPJCPF") <> String.Empty Then
-
+                        e.Graphics.DrawString(IIf(Me.CNPJCPF, "CNPJ/CPF: ", My.Resources.Strings.CNPJCPF_GERAL & ": ") & .Rows(Me.RegistroAtual).Item("CNPJCPF"), Me.Fonte_Italic, Brushes.Black, New RectangleF(e.MarginBounds.Left, Y, 300, 15))
                         e.Graphics.DrawString(IIf(Me.IERG, "IE/RG: ", My.Resources.Strings.IERG_GERAL & ": ") & .Rows(Me.RegistroAtual).Item("IERG"), Me.Fonte_Italic, Brushes.Black, New RectangleF(e.MarginBounds.Left + 310, Y, 250, 15))
                     Else
                         e.Graphics.DrawString(IIf(Me.IERG, "IE/RG: ", My.Resources.Strings.IERG_GERAL & ": ") & .Rows(Me.RegistroAtual).Item("IERG"), Me.Fonte_Italic, Brushes.Black, New RectangleF(e.MarginBounds.Left, Y, 300, 15))
@@ -441,7 +440,7 @@ Public MustInherit Class Relatorios
                 ' A different initial sends the next contact to a new page, whose first step is
                 ' the letter tab. Within the same letter, contacts are separated by 20.
                 If Me.RegistroAtual < .Rows.Count Then
-                    If Left(.Rows(Me.RegistroAtual).Item("Contatos.Nome"), 1).ToUpper = Me.LetraAtual Then
+                    If IIf(.Rows(Me.RegistroAtual).Item("Letra"), Left(.Rows(Me.RegistroAtual).Item("Contatos.Nome"), 1).ToUpper, "*") = Me.LetraAtual Then
                         Y = Y + 20
                         Me.Fase = eFase.CONTATO
                     Else
@@ -694,9 +693,8 @@ Public MustInherit Class Relatorios
                     Using Fundo As New SolidBrush(Me.Background_Color)
                         e.Graphics.FillRectangle(Fundo, New Rectangle(e.MarginBounds.Left, Y - 2, e.MarginBounds.Width, 20))
                     End Using
-                    e.Graphics.DrawString(IIf(Me.CNPJCPF, "CNPJ/CPF: ", My.Resources.Strings.CNPJCPF_GERAL & ": ") & .Rows(Me.RegistroAtual).Item("CNPJCPF"), Me.Fonte_Italic, Brushes.Black, New RectangleF(e.MarginBounds.Left, Y, 300, 15))
                     If .Rows(Me.RegistroAtual).Item("CNPJCPF") <> String.Empty Then
-
+                        e.Graphics.DrawString(IIf(Me.CNPJCPF, "CNPJ/CPF: ", My.Resources.Strings.CNPJCPF_GERAL & ": ") & .Rows(Me.RegistroAtual).Item("CNPJCPF"), Me.Fonte_Italic, Brushes.Black, New RectangleF(e.MarginBounds.Left, Y, 300, 15))
                         e.Graphics.DrawString(IIf(Me.IERG, "IE/RG: ", My.Resources.Strings.IERG_GERAL & ": ") & .Rows(Me.RegistroAtual).Item("IERG"), Me.Fonte_Italic, Brushes.Black, New RectangleF(e.MarginBounds.Left + 310, Y, 250, 15))
                     Else
                         e.Graphics.DrawString(IIf(Me.IERG, "IE/RG: ", My.Resources.Strings.IERG_GERAL & ": ") & .Rows(Me.RegistroAtual).Item("IERG"), Me.Fonte_Italic, Brushes.Black, New RectangleF(e.MarginBounds.Left, Y, 300, 15))
@@ -1005,9 +1003,8 @@ Public MustInherit Class Relatorios
                     Using Fundo As New SolidBrush(Me.Background_Color)
                         e.Graphics.FillRectangle(Fundo, New Rectangle(e.MarginBounds.Left, Y - 2, e.MarginBounds.Width, 20))
                     End Using
-                    e.Graphics.DrawString(IIf(Me.CNPJCPF, "CNPJ/CPF: ", My.Resources.Strings.CNPJCPF_GERAL & ": ") & .Rows(Me.RegistroAtual).Item("CNPJCPF"), Me.Fonte_Italic, Brushes.Black, New RectangleF(e.MarginBounds.Left, Y, 300, 15))
                     If .Rows(Me.RegistroAtual).Item("CNPJCPF") <> String.Empty Then
-
+                        e.Graphics.DrawString(IIf(Me.CNPJCPF, "CNPJ/CPF: ", My.Resources.Strings.CNPJCPF_GERAL & ": ") & .Rows(Me.RegistroAtual).Item("CNPJCPF"), Me.Fonte_Italic, Brushes.Black, New RectangleF(e.MarginBounds.Left, Y, 300, 15))
                         e.Graphics.DrawString(IIf(Me.IERG, "IE/RG: ", My.Resources.Strings.IERG_GERAL & ": ") & .Rows(Me.RegistroAtual).Item("IERG"), Me.Fonte_Italic, Brushes.Black, New RectangleF(e.MarginBounds.Left + 310, Y, 250, 15))
                     Else
                         e.Graphics.DrawString(IIf(Me.IERG, "IE/RG: ", My.Resources.Strings.IERG_GERAL & ": ") & .Rows(Me.RegistroAtual).Item("IERG"), Me.Fonte_Italic, Brushes.Black, New RectangleF(e.MarginBounds.Left, Y, 300, 15))
@@ -1260,9 +1257,8 @@ Public MustInherit Class Relatorios
                     Using Fundo As New SolidBrush(Me.Background_Color)
                         e.Graphics.FillRectangle(Fundo, New Rectangle(e.MarginBounds.Left, Y - 2, e.MarginBounds.Width, 20))
                     End Using
-                    e.Graphics.DrawString(IIf(Me.CNPJCPF, "CNPJ/CPF: ", My.Resources.Strings.CNPJCPF_GERAL & ": ") & .Rows(Me.RegistroAtual).Item("CNPJCPF"), Me.Fonte_Italic, Brushes.Black, New RectangleF(e.MarginBounds.Left, Y, 300, 15))
                     If .Rows(Me.RegistroAtual).Item("CNPJCPF") <> String.Empty Then
-
+                        e.Graphics.DrawString(IIf(Me.CNPJCPF, "CNPJ/CPF: ", My.Resources.Strings.CNPJCPF_GERAL & ": ") & .Rows(Me.RegistroAtual).Item("CNPJCPF"), Me.Fonte_Italic, Brushes.Black, New RectangleF(e.MarginBounds.Left, Y, 300, 15))
                         e.Graphics.DrawString(IIf(Me.IERG, "IE/RG: ", My.Resources.Strings.IERG_GERAL & ": ") & .Rows(Me.RegistroAtual).Item("IERG"), Me.Fonte_Italic, Brushes.Black, New RectangleF(e.MarginBounds.Left + 310, Y, 250, 15))
                     Else
                         e.Graphics.DrawString(IIf(Me.IERG, "IE/RG: ", My.Resources.Strings.IERG_GERAL & ": ") & .Rows(Me.RegistroAtual).Item("IERG"), Me.Fonte_Italic, Brushes.Black, New RectangleF(e.MarginBounds.Left, Y, 300, 15))

@@ -204,10 +204,10 @@ Namespace Reports
                             New Rectangle(e.MarginBounds.Left, CInt(Y - 2), e.MarginBounds.Width, 20))
                     End Using
 
-                    e.Graphics.DrawString(IIf(CNPJCPF = True, "CNPJ/CPF: ", My.Resources.Language.CNPJCPF_GERAL & ": ") & .Rows(CInt(RegistroAtual))("CNPJCPF"), CType(Fonte_Italic, Font), Brushes.Black, New RectangleF(e.MarginBounds.Left, Y, 300, 15))
                     ' With a CNPJ/CPF present, IE/RG moves to a second column 310 units in.
                     ' Otherwise it takes the first column.
                     If .Rows(CInt(RegistroAtual))("CNPJCPF") <> String.Empty Then
+                        e.Graphics.DrawString(IIf(CNPJCPF = True, "CNPJ/CPF: ", My.Resources.Language.CNPJCPF_GERAL & ": ") & .Rows(CInt(RegistroAtual))("CNPJCPF"), CType(Fonte_Italic, Font), Brushes.Black, New RectangleF(e.MarginBounds.Left, Y, 300, 15))
                         e.Graphics.DrawString(IIf(IERG = True, "IE/RG: ", My.Resources.Language.IERG_GERAL & ": ") & .Rows(CInt(RegistroAtual))("IERG"), CType(Fonte_Italic, Font), Brushes.Black, New RectangleF(e.MarginBounds.Left + 310, Y, 250, 15))
                     Else
                         e.Graphics.DrawString(IIf(IERG = True, "IE/RG: ", My.Resources.Language.IERG_GERAL & ": ") & .Rows(CInt(RegistroAtual))("IERG"), CType(Fonte_Italic, Font), Brushes.Black, New RectangleF(e.MarginBounds.Left, Y, 300, 15))

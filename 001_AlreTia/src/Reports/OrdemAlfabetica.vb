@@ -193,9 +193,9 @@ Namespace Reports
                     e.Graphics.FillRectangle(New SolidBrush(Background_Color), New Rectangle(e.MarginBounds.Left, Y - 2, e.MarginBounds.Width, 20))
 
                     'DESENHA O CNPJ/CPF E O IE/RG
-                    e.Graphics.DrawString(IIf(CNPJCPF, "CNPJ/CPF: ", My.Resources.Language.CNPJCPF_GERAL & ": ") & .Rows(RegistroAtual)("CNPJCPF"), Fonte_Italic, Brushes.Black, New RectangleF(e.MarginBounds.Left, Y, 300, 15))
                     ' With a CNPJ/CPF present, IE/RG takes a second column 310 units in.
                     If .Rows(RegistroAtual)("CNPJCPF") <> String.Empty Then
+                        e.Graphics.DrawString(IIf(CNPJCPF, "CNPJ/CPF: ", My.Resources.Language.CNPJCPF_GERAL & ": ") & .Rows(RegistroAtual)("CNPJCPF"), Fonte_Italic, Brushes.Black, New RectangleF(e.MarginBounds.Left, Y, 300, 15))
                         e.Graphics.DrawString(IIf(IERG, "IE/RG: ", My.Resources.Language.IERG_GERAL & ": ") & .Rows(RegistroAtual)("IERG"), Fonte_Italic, Brushes.Black, New RectangleF(e.MarginBounds.Left + 310, Y, 250, 15))
                     Else
                         e.Graphics.DrawString(IIf(IERG, "IE/RG: ", My.Resources.Language.IERG_GERAL & ": ") & .Rows(RegistroAtual)("IERG"), Fonte_Italic, Brushes.Black, New RectangleF(e.MarginBounds.Left, Y, 300, 15))
