@@ -340,7 +340,7 @@ Public Class FrmContatos
     Private Sub Texto_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles TxtNome.KeyPress, TxtDataNascimento.KeyPress, TxtCNPJCPF.KeyPress, TxtIERG.KeyPress, TxtEndereco.KeyPress, TxtNumero.KeyPress, TxtBairro.KeyPress, TxtCidade.KeyPress, TxtUF.KeyPress, TxtCEP.KeyPress, TxtSite.KeyPress, TxtObservacoes.KeyPress
     End Sub
 
-    Private Sub Texto_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles TxtDataNascimento.LostFocus, TxtCNPJCPF.LostFocus, TxtCEP.LostFocus
+    Private Sub Texto_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles TxtNome.LostFocus, TxtDataNascimento.LostFocus, TxtCNPJCPF.LostFocus, TxtCEP.LostFocus
         If sender Is TxtNome Then
             LblPressione.Visible = False
         ElseIf sender Is TxtDataNascimento Then
@@ -531,7 +531,7 @@ Public Class FrmContatos
                     Next
 
                     If categoria_encontrada = False Then
-                        CmbCategoria.Text = My.Resources.Strings.CATEGORIA_NOT_FOUND & " (" & .Rows(0).Item("Codigo") & ")"
+                        CmbCategoria.Text = My.Resources.Strings.CATEGORIA_NOT_FOUND & " (" & .Rows(0).Item("Categoria") & ")"
                     End If
 
                     If .Rows(0).Item("DataNascimento") IsNot DBNull.Value Then
@@ -912,7 +912,7 @@ Public Class FrmContatos
 
         LstResultados.Items.Clear()
         If e.Error Is Nothing Then
-            If e.Result IsNot Nothing Then
+            If e.Result IsNot Nothing AndAlso e.Result.Count > 0 Then
                 LstResultados.Items.AddRange(e.Result.ToArray)
                 ' After a successful search the first result is preselected, so Enter opens it
                 ' directly.
@@ -1010,7 +1010,9 @@ Public Class FrmContatos
             ' A focused item gets the blue highlight. Other items get a white background, or the
             ' pale error colour with gray text when the category is inactive.
             If (e.State And DrawItemState.Focus) <> 0 Then
-                e.Graphics.FillRectangle(New SolidBrush(Focus), New Rectangle(e.Bounds.X, e.Bounds.Y, e.Bounds.Width, e.Bounds.Height))
+                Using FocusBrush As New SolidBrush(Focus)
+                    e.Graphics.FillRectangle(FocusBrush, New Rectangle(e.Bounds.X, e.Bounds.Y, e.Bounds.Width, e.Bounds.Height))
+                End Using
                 MyBrushFore = Brushes.Black
             Else
                 If (e.State And DrawItemState.ComboBoxEdit) Then
@@ -1028,6 +1030,7 @@ Public Class FrmContatos
                     MyBrushBack = New SolidBrush(ErrorColor)
                 End If
                 e.Graphics.FillRectangle(MyBrushBack, New Rectangle(e.Bounds.X, e.Bounds.Y, e.Bounds.Width, e.Bounds.Height))
+                If MyBrushBack IsNot Brushes.White Then MyBrushBack.Dispose()
                 If objCategoria.Status = True Then
                     MyBrushFore = Brushes.Black
                 Else
@@ -1037,10 +1040,12 @@ Public Class FrmContatos
 
             ' A 14 x 14 colour swatch taken from the category's Cor is drawn at the left. The text
             ' starts 25 px in, clear of the swatch.
-            e.Graphics.FillRectangle(New SolidBrush(Sistema.Cores.Item(CmbCategoria.Items.Item(e.Index).Cor)), New Rectangle(e.Bounds.Left + 2, e.Bounds.Top + 2, 14, 14))
-            e.Graphics.DrawRectangle(New Pen(Color.FromArgb(100, 255, 255, 255)), New Rectangle(e.Bounds.Left + 3, e.Bounds.Top + 3, 13, 13))
-            e.Graphics.DrawRectangle(New Pen(Sistema.Borders.Item(CmbCategoria.Items.Item(e.Index).Cor)), New Rectangle(e.Bounds.Left + 2, e.Bounds.Top + 2, 14, 14))
-            e.Graphics.DrawString(CmbCategoria.Items.Item(e.Index).Descricao, New Font("Arial", 9, FontStyle.Regular), MyBrushFore, e.Bounds.X + 25, e.Bounds.Y + 3)
+            Using CorBrush As New SolidBrush(Sistema.Cores.Item(CmbCategoria.Items.Item(e.Index).Cor)), LuzPen As New Pen(Color.FromArgb(100, 255, 255, 255)), BordaPen As New Pen(Sistema.Borders.Item(CmbCategoria.Items.Item(e.Index).Cor)), TextoFont As New Font("Arial", 9, FontStyle.Regular)
+                e.Graphics.FillRectangle(CorBrush, New Rectangle(e.Bounds.Left + 2, e.Bounds.Top + 2, 14, 14))
+                e.Graphics.DrawRectangle(LuzPen, New Rectangle(e.Bounds.Left + 3, e.Bounds.Top + 3, 13, 13))
+                e.Graphics.DrawRectangle(BordaPen, New Rectangle(e.Bounds.Left + 2, e.Bounds.Top + 2, 14, 14))
+                e.Graphics.DrawString(CmbCategoria.Items.Item(e.Index).Descricao, TextoFont, MyBrushFore, e.Bounds.X + 25, e.Bounds.Y + 3)
+            End Using
 
         End If
         e.DrawFocusRectangle()
