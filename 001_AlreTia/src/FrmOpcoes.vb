@@ -135,12 +135,12 @@ Public Class FrmOpcoes
 
             ' Erro set by the caller forces a rewrite even when the path is unchanged. Otherwise
             ' only an edited path leads to a new database file.
-            If Not TxtCaminho.Text = DBInfo.Filename Or Erro Then
+            If DBInfo Is Nothing OrElse Not TxtCaminho.Text = DBInfo.Filename Or Erro Then
                 Dim NewDBInfo As New OleDBDatabase
 
                 NewDBInfo.Provider = "Microsoft.JET.OLEDB.4.0"
                 NewDBInfo.Filename = TxtCaminho.Text
-                NewDBInfo.Password = DBInfo.Password
+                NewDBInfo.Password = If(DBInfo Is Nothing, Nothing, DBInfo.Password)
 
                 ' DatabaseInfo is switched to the chosen file before Verificar_BD so the check
                 ' runs against it. Every path out of this block puts DBInfo back (469, 478, 492,
@@ -179,16 +179,15 @@ Public Class FrmOpcoes
                         ' File layout: a length-prefixed string header, then each encrypted
                         ' Integer as 4 little-endian bytes. A 10-value result adds 40 bytes after
                         ' the header. The reader must keep this order.
-                        Dim BW_Binary As New IO.BinaryWriter(New IO.FileStream(Sistema.DATABASE_XML, IO.FileMode.Create))
-                        Dim Result() As Integer = .Encrypt(CStr(NewDBInfo.ToXML()), Nothing)
+                        Using BW_Binary As New IO.BinaryWriter(New IO.FileStream(Sistema.DATABASE_XML, IO.FileMode.Create))
+                            Dim Result() As Integer = .Encrypt(CStr(NewDBInfo.ToXML()), Nothing)
 
-                        BW_Binary.Write("ALRETIA     2014    DATABASE     XML     FILE")
+                            BW_Binary.Write("ALRETIA     2014    DATABASE     XML     FILE")
 
-                        For Each Val As Integer In Result
-                            BW_Binary.Write(Val)
-                        Next
-
-                        BW_Binary.Close()
+                            For Each Val As Integer In Result
+                                BW_Binary.Write(Val)
+                            Next
+                        End Using
                     End With
 
                     MsgBox(My.Resources.Strings.REINICIAR_SISTEMA, MsgBoxStyle.Information, "AlreTia PRO 2014.3.2")
