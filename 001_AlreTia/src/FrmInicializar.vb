@@ -42,7 +42,10 @@ Public Class FrmInicializar
         e.Graphics.TextRenderingHint = System.Drawing.Text.TextRenderingHint.AntiAlias
         e.Graphics.TextContrast = 0
 
-        e.Graphics.DrawString("Carregando...", FF, New SolidBrush(Color.FromArgb(255, 210, 230, 240)), 10, Me.Height - 30)
+        Using Pincel As New SolidBrush(Color.FromArgb(255, 210, 230, 240))
+            e.Graphics.DrawString("Carregando...", FF, Pincel, 10, Me.Height - 30)
+        End Using
+        FF.Dispose()
 
         e.Dispose()
 

@@ -373,6 +373,8 @@ Public Class FrmPrincipal
         'Desenhando linha vertical: (CmbCategorias.Left - 1)
         e.Graphics.DrawLine(LinePen1, CmbCategorias.Left - 1, 0, CmbCategorias.Left - 1, sender.Height - 3)
         e.Graphics.DrawLine(LinePen1, CmbCategorias.Left + CmbCategorias.Width, 0, CmbCategorias.Left + CmbCategorias.Width, sender.Height - 3)
+        LinePen1.Dispose()
+        LinePen2.Dispose()
     End Sub
     '------------------------------------------------------------------------------------------------
     '---------------- CONTROLE DO COMBOBOX DE CATEGORIAS: CmbCategorias ----------------
