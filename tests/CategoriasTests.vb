@@ -70,6 +70,12 @@ Public Class CategoriasTests
             Form.Excluir()
             Assert.AreEqual(0, New SIC.Business.Categorias().GetByCodigo(8).Tables(0).Rows.Count)
             Assert.IsEmpty(Respostas.Textos.Where(Function(Mensagem) Not Mensagem.Contains("Amigos")))
+
+            ' A search cancelled before its first row finds nothing.
+            Chamar(Padrao("FrmCarregando"), "BtnCancelar_Click", Nothing, EventArgs.Empty)
+            Form.Localizar_DoWork(Nothing, Busca)
+            Form.Localizar_RunWorkerCompleted(Nothing, New RunWorkerCompletedEventArgs(Busca.Result, Nothing, False))
+            Assert.AreEqual(Texto("SEM_RESULTADOS"), Controle(Form, "LstResultados").Items(0).Text)
         End Using
     End Sub
 

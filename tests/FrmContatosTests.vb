@@ -162,6 +162,8 @@ Public Class FrmContatosTests
         Caixa("TxtLocalizar").Text = ""
         Janela.Localizar_DoWork(Nothing, Trabalho)
         Assert.IsEmpty(Trabalho.Result)
+        Janela.Localizar_RunWorkerCompleted(Nothing, New RunWorkerCompletedEventArgs(Trabalho.Result, Nothing, False))
+        Assert.AreEqual({Texto("SEM_RESULTADOS")}, Resultados.Items.Cast(Of ListViewItem).Select(Function(Item) Item.Text).ToArray)
     End Sub
 
     <Test>

@@ -48,7 +48,8 @@ Public Class ImportarTests
     <Test>
     Public Sub Each_older_layout_replaces_the_contacts_and_categories()
         Dados_Atuais()
-        Assert.IsNull(Importar(NewFile("alretia10.mdb", ImporterTests.ALRETIA_10)))
+        ' Rita's CPF lost its leading zero where it was stored as a number.
+        Assert.IsNull(Importar(NewFile("alretia10.mdb", ImporterTests.ALRETIA_10 & "INSERT INTO Contatos VALUES ('Rita Souza', 'Rua E', 'Caxias do Sul', 'RS', '95010000', '3222-3333', NULL, NULL, 7, NULL, NULL, '1234567890');")))
         Dim Padaria As Contato = Lido("Padaria Pão Bom")
         Assert.AreEqual({1UI, 7UI}, {Padaria.Codigo, Padaria.Categoria})
         Assert.AreEqual({"Clientes"}, Descricoes())
@@ -56,10 +57,13 @@ Public Class ImportarTests
         Assert.AreEqual({"11.222.333/0001-81", "123", "RS", "95010-000", "www.paobom.com", "Entrega às 6h"}, Colunas("Padaria Pão Bom", "CNPJCPF", "IERG", "UF", "CEP", "Site", "Observacoes"))
         Assert.AreEqual({"3222-1010", "9999-2020"}, Numeros("Padaria Pão Bom"))
         Assert.AreEqual("pao@bom.com", Padaria.Telefones(0).Email)
+        Assert.AreEqual({Contato.eTipo.FISICA, "1234567890"}, {Lido("Rita Souza").Tipo, Colunas("Rita Souza", "CNPJCPF")(0)})
         Assert.IsNull(Lido("Zé Atual"))
 
-        Assert.IsNull(Importar(NewFile("alretia15.mdb", ImporterTests.ALRETIA_15)))
+        ' Dora's empty columns are NULL.
+        Assert.IsNull(Importar(NewFile("alretia15.mdb", ImporterTests.ALRETIA_15 & "INSERT INTO Contatos VALUES ('Dora Reis', 0, NULL, NULL, NULL, 'Rua D', NULL, NULL, 'Farroupilha', 'RS', '95180-000', '3268-1111', NULL, NULL, NULL);")))
         Assert.AreEqual({"111.444.777-35", #5/4/1990#, "20", "Centro", "95700-000"}, Colunas("Bruna Lima", "CNPJCPF", "DataNascimento", "Numero", "Bairro", "CEP"))
+        Assert.AreEqual({"3268-1111"}, Numeros("Dora Reis"))
         Assert.IsEmpty(Descricoes())
 
         Assert.IsNull(Importar(NewFile("mycardfile.mdb", ImporterTests.MYCARDFILE)))

@@ -86,9 +86,10 @@ Public Class ImprimirTests
         Contato("alice")
         Contato("Bruno", Telefones:=45)
         Contato("1 Pizzaria")
+        Contato("2 Padaria")
 
         Dim Relatorio As New OrdemAlfabetica(eTipo.BASICO, True, True) With {.DataSet = New SIC.Business.Contatos().RelatorioByLetra(Nothing)}
-        Assert.AreEqual({3, 45, 48, 49}, Impressas(Relatorio))
+        Assert.AreEqual({3, 45, 48, 50}, Impressas(Relatorio))
     End Sub
 
     <Test>

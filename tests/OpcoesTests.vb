@@ -45,6 +45,13 @@ Public Class OpcoesTests
         Assert.AreEqual(Atual, DatabaseInfo.Filename)
         AlreTia.Sistema.Inicializar()
         Assert.AreEqual(Copia, DatabaseInfo.Filename)
+
+        ' After a start that could not read DATABASE_XML there are no settings to compare with.
+        Dim Outra As String = NewFile("Outra agenda.mdb", Schema)
+        DatabaseInfo = Nothing
+        Assert.AreEqual({Texto("DB_XML_ERROR"), Texto("REINICIAR_SISTEMA")}, Confirmar(Outra))
+        AlreTia.Sistema.Inicializar()
+        Assert.AreEqual(Outra, DatabaseInfo.Filename)
     End Sub
 
     <Test>

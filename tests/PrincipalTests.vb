@@ -120,6 +120,8 @@ Public Class PrincipalTests
         Dim Dia As New Date(Today.Year, 3, 4)
         NewContato("Ana", Nascimento:=Today.AddYears(-30))
         NewContato("Bruno", Nascimento:=Dia.AddYears(-20))
+        ' A 29 February birthday in a year without that day leaves the other days bolded.
+        NewContato("Carla", Nascimento:=New Date(2000, 2, 29))
         Abrir()
 
         Regiao(3)
