@@ -30,8 +30,8 @@ Public Class FrmOpcoes
 
                 Try
                     ' GetFullPath resolves a relative name against the current directory. It is
-                    ' stored back so the comparison at 422 matches what the text box shows. On an
-                    ' invalid path the raw name is kept.
+                    ' stored back so the comparison in BtnConfirmar_Click matches what the text
+                    ' box shows. On an invalid path the raw name is kept.
                     Dim Str As String = IO.Path.GetFullPath(DBInfo.Filename)
                     TxtCaminho.Text = Str
                     DBInfo.Filename = Str
@@ -143,8 +143,7 @@ Public Class FrmOpcoes
                 NewDBInfo.Password = If(DBInfo Is Nothing, Nothing, DBInfo.Password)
 
                 ' DatabaseInfo is switched to the chosen file before Verificar_BD so the check
-                ' runs against it. Every path out of this block puts DBInfo back (469, 478, 492,
-                ' 495).
+                ' runs against it. Every path out of this block puts DBInfo back.
                 DatabaseInfo = NewDBInfo
 
                 Try
@@ -212,7 +211,7 @@ Public Class FrmOpcoes
                 Close()
             End If
 
-            ' Also reached after the inner catch at 476, so the view type is saved even when
+            ' Also reached after the inner catch of the file write, so the view type is saved even when
             ' writing the file failed. It is skipped when an exception reaches the outer catches.
             My.Settings.ViewType = ViewType
             My.Settings.Save()
