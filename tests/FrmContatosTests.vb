@@ -4,7 +4,7 @@ Imports NUnit.Framework
 Imports SIC.Objects
 
 ''' <summary>
-''' Adding, editing and deleting a contact with phones and photo (jobs J10-J17) through the
+''' Adding, editing and deleting a contact with phones and photo through the
 ''' program's FrmContatos, FrmTelefones, FrmAjustarFoto and FrmCarregando on a fresh database.
 ''' </summary>
 <TestFixture>
@@ -62,7 +62,7 @@ Public Class FrmContatosTests
     End Sub
 
     <Test>
-    Public Sub J10_add_a_new_name_with_a_phone()
+    Public Sub Add_a_new_name_with_a_phone()
         Using Respostas As New Mensagens
             Abrir("Al")
             Caixa("TxtNome").Text = "Ana Sílvia"
@@ -107,7 +107,7 @@ Public Class FrmContatosTests
     End Sub
 
     <Test>
-    Public Sub J11_edit_and_rename_keep_the_phones_and_the_favourite_flag()
+    Public Sub Edit_and_rename_keep_the_phones_and_the_favourite_flag()
         Dim Bruno As Contato = NewContato("Bruno")
         Call New SIC.Business.Contatos().UpdateFavorito(Bruno.Codigo, True)
         Abrir("Bruno")
@@ -122,7 +122,7 @@ Public Class FrmContatosTests
     End Sub
 
     <Test>
-    Public Sub J12_delete_after_asking()
+    Public Sub Delete_after_asking()
         Dim Ana As Contato = NewContato("Ana")
         Abrir("Ana")
 
@@ -137,7 +137,7 @@ Public Class FrmContatosTests
     End Sub
 
     <Test>
-    Public Sub J13_search_tab_finds_opens_and_cancels()
+    Public Sub Search_tab_finds_opens_and_cancels()
         NewContato("Ana Sílvia")
         NewContato("Bruno")
         Abrir()
@@ -167,7 +167,7 @@ Public Class FrmContatosTests
     End Sub
 
     <Test>
-    Public Sub J14_phones_suggested_made_default_moved_and_removed()
+    Public Sub Phones_suggested_made_default_moved_and_removed()
         Dim Ana As Contato = NewContato("Ana")
         Abrir("Ana")
         Dim Sugestoes As String() = Nothing
@@ -212,7 +212,7 @@ Public Class FrmContatosTests
     End Sub
 
     <Test>
-    Public Sub J15_photo_framed_saved_on_a_retry_shown_as_thumbnail_and_cleared()
+    Public Sub Photo_framed_saved_on_a_retry_shown_as_thumbnail_and_cleared()
         NewContato("Ana")
         Dim Arquivo As String = IO.Path.Combine(Folder, "foto.png")
         Using Imagem As New Drawing.Bitmap(400, 300), Desenho As Drawing.Graphics = Drawing.Graphics.FromImage(Imagem)
@@ -256,7 +256,7 @@ Public Class FrmContatosTests
     End Sub
 
     <Test>
-    Public Sub J16_site_handed_to_the_system_to_open()
+    Public Sub Site_handed_to_the_system_to_open()
         Dim Marca As String = IO.Path.Combine(Folder, "aberto")
         Dim Site As String = IO.Path.Combine(Folder, "navegador.sh")
         IO.File.WriteAllText(Site, "#!/bin/sh" & vbLf & "touch '" & Marca & "'" & vbLf)
@@ -272,7 +272,7 @@ Public Class FrmContatosTests
     End Sub
 
     <Test>
-    Public Sub J17_CPF_and_CNPJ_formatted_and_checked_unless_the_option_is_off()
+    Public Sub CPF_and_CNPJ_formatted_and_checked_unless_the_option_is_off()
         NewContato("Ana")
         Abrir("Ana")
         Dim Documento As TextBox = Caixa("TxtCNPJCPF")

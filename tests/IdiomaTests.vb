@@ -3,7 +3,7 @@ Imports System.Windows.Forms
 Imports SIC.Objects.Geral
 
 ''' <summary>
-''' J29: the language chosen in Options, read back through the program's own resources.
+''' The language chosen in Options, read back through the program's own resources.
 ''' </summary>
 <TestFixture>
 Public Class IdiomaTests

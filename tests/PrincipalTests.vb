@@ -3,7 +3,7 @@ Imports NUnit.Framework
 Imports SIC.Objects
 
 ''' <summary>
-''' The main window's list of contacts (jobs J1-J9) through FrmPrincipal on a fresh database.
+''' The main window's list of contacts through FrmPrincipal on a fresh database.
 ''' </summary>
 <TestFixture>
 Public Class PrincipalTests
@@ -48,7 +48,7 @@ Public Class PrincipalTests
     End Sub
 
     <Test>
-    Public Sub J1_letters_and_star()
+    Public Sub Letters_and_star()
         NewContato("Ana Sílvia")
         NewContato("Bruno")
         NewContato("1 Pizzaria")
@@ -60,7 +60,7 @@ Public Class PrincipalTests
     End Sub
 
     <Test>
-    Public Sub J2_active_categories_filter_the_list()
+    Public Sub Active_categories_filter_the_list()
         NewCategoria(1, "Amigos", True)
         NewCategoria(2, "Antigos", False)
         NewContato("Ana", 1)
@@ -76,7 +76,7 @@ Public Class PrincipalTests
     End Sub
 
     <Test>
-    Public Sub J3_search_as_you_type_and_cancel()
+    Public Sub Search_as_you_type_and_cancel()
         NewContato("Ana Sílvia")
         NewContato("Bruno")
         Dim Pesquisa As TextBox = Controle(Abrir(), "TxtPesquisar")
@@ -95,7 +95,7 @@ Public Class PrincipalTests
     End Sub
 
     <Test>
-    Public Sub J4_history_of_the_opened_contacts()
+    Public Sub History_of_the_opened_contacts()
         NewContato("Ana")
         Call New SIC.Business.Contatos().UpdateAcesso(NewContato("Bruno").Codigo)
         Abrir()
@@ -106,7 +106,7 @@ Public Class PrincipalTests
     End Sub
 
     <Test>
-    Public Sub J5_favourites()
+    Public Sub Favourites()
         NewContato("Ana")
         Call New SIC.Business.Contatos().UpdateFavorito(NewContato("Bruno").Codigo, True)
         Abrir()
@@ -116,7 +116,7 @@ Public Class PrincipalTests
     End Sub
 
     <Test>
-    Public Sub J6_birthdays_of_today_and_of_a_day_picked_in_the_calendar()
+    Public Sub Birthdays_of_today_and_of_a_day_picked_in_the_calendar()
         Dim Dia As New Date(Today.Year, 3, 4)
         NewContato("Ana", Nascimento:=Today.AddYears(-30))
         NewContato("Bruno", Nascimento:=Dia.AddYears(-20))
@@ -138,7 +138,7 @@ Public Class PrincipalTests
     End Sub
 
     <Test>
-    Public Sub J7_open_from_the_context_menu()
+    Public Sub Open_from_the_context_menu()
         Dim Ana As Contato = NewContato("Ana")
         Abrir()
         Dim Aberto As String = Nothing
@@ -155,7 +155,7 @@ Public Class PrincipalTests
     End Sub
 
     <Test>
-    Public Sub J8_delete_from_the_list_after_asking()
+    Public Sub Delete_from_the_list_after_asking()
         NewContato("Ana")
         Abrir()
 
@@ -171,7 +171,7 @@ Public Class PrincipalTests
     End Sub
 
     <Test>
-    Public Sub J9_view_types_and_the_growing_row_of_the_dynamic_one()
+    Public Sub View_types_and_the_growing_row_of_the_dynamic_one()
         NewContato("Ana")
         NewContato("Alice")
         Try
