@@ -295,8 +295,8 @@ Public NotInheritable Class FontManager
     ''' </summary>
     Friend Shared Function GetFontFromResources(ByVal dict As ResourceDictionary, ByRef detectedFont As Font) As Boolean
         '// Check whether the dictionary itself has a font merged dictionary
-        Dim f As Font = Nothing
-        If (InlineAssignHelper(f, GetFont(dict))) IsNot Nothing Then
+        Dim f As Font = GetFont(dict)
+        If f IsNot Nothing Then
             detectedFont = f
             Return True
         Else
@@ -337,13 +337,5 @@ Public NotInheritable Class FontManager
         ' Only host and path are compared, ignoring case, so ".../Styles/LargeFonts.xaml" equals
         ' ".../styles/largefonts.xaml". Query and fragment are ignored.
         Return Uri.Compare(first, second, UriComponents.Host Or UriComponents.Path, UriFormat.SafeUnescaped, StringComparison.InvariantCultureIgnoreCase) = 0
-    End Function
-
-    ''' <summary>
-    ''' Assigns and returns the value, so GetFontFromResources can store and test in one expression.
-    ''' </summary>
-    Private Shared Function InlineAssignHelper(Of T)(ByRef target As T, ByVal value As T) As T
-        target = value
-        Return value
     End Function
 End Class
