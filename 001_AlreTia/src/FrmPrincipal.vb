@@ -364,7 +364,6 @@ Public Class FrmPrincipal
     '------------------------------------------------------------------------------------------------
     Private Sub PanelTop_Paint(ByVal sender As Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles PanelTop.Paint
         Dim LinePen1 As Pen = New Pen(Color.FromArgb(&HFFE3E9EF))
-        Dim LinePen2 As Pen = New Pen(Color.FromArgb(&HFFABADB3))
 
         'Desenhando linha inferior:
         e.Graphics.DrawLine(Pens.White, 0, sender.Height - 1, sender.Width, sender.Height - 1)
@@ -374,7 +373,6 @@ Public Class FrmPrincipal
         e.Graphics.DrawLine(LinePen1, CmbCategorias.Left - 1, 0, CmbCategorias.Left - 1, sender.Height - 3)
         e.Graphics.DrawLine(LinePen1, CmbCategorias.Left + CmbCategorias.Width, 0, CmbCategorias.Left + CmbCategorias.Width, sender.Height - 3)
         LinePen1.Dispose()
-        LinePen2.Dispose()
     End Sub
     '------------------------------------------------------------------------------------------------
     '---------------- CONTROLE DO COMBOBOX DE CATEGORIAS: CmbCategorias ----------------
