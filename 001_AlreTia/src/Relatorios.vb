@@ -588,9 +588,6 @@ Public MustInherit Class Relatorios
         ''' and on every page that starts in CATEGORIA.
         ''' </summary>
         Private Sub Imprimir_Borda(ByVal e As Drawing.Printing.PrintPageEventArgs)
-            Dim Font_Italic As New Font(Me.Fonte_Padrao.Name, Me.Fonte_Padrao.Size, FontStyle.Bold)
-            Dim Font As New Font(Me.Fonte_Padrao.Name, Me.Fonte_Padrao.Size - 2, FontStyle.Bold)
-            Dim Background As New SolidBrush(Me.Background_Letra)
             Dim LarguraBarra As Integer = 0
             Dim Restante As Integer = 0
 
@@ -614,9 +611,6 @@ Public MustInherit Class Relatorios
                     e.Graphics.FillRectangle(Fundo, New Rectangle(e.PageBounds.Right - 20, Restante, Relatorios.LARGURA_RECTANGLE, LarguraBarra))
                 End Using
             End With
-            Font_Italic.Dispose()
-            Font.Dispose()
-            Background.Dispose()
         End Sub
 
         ''' <summary>
