@@ -90,7 +90,6 @@ Public Class Database
             If Connection.State = ConnectionState.Closed Then Connection.Open()
             DataAdapter.SelectCommand = Command
             DataAdapter.Fill(DS)
-            Connection.Close()
 
             Return DS
         Catch
@@ -108,7 +107,6 @@ Public Class Database
             If Connection.State = ConnectionState.Closed Then Connection.Open()
             DataAdapter.SelectCommand = Command
             DataAdapter.Fill(DataSet)
-            Connection.Close()
         Catch
             Throw
         Finally
