@@ -89,8 +89,6 @@ Namespace Reports
         End Sub
 
         Private Sub Imprimir_Borda(ByVal e As System.Drawing.Printing.PrintPageEventArgs)
-            Dim Fonte1 As New Font("Tahoma", 12, FontStyle.Bold)
-            Dim Fonte2 As New Font("Tahoma", 10, FontStyle.Bold)
             Dim Height As Integer = 0
             Dim Top As Integer = 0
             Dim Rectangle As Rectangle
@@ -115,8 +113,6 @@ Namespace Reports
             Using Pincel As New SolidBrush(Color.FromArgb(255, Sistema.Tiles(Cor).R, Sistema.Tiles(Cor).G, Sistema.Tiles(Cor).B))
                 e.Graphics.FillRectangle(Pincel, Rectangle)
             End Using
-            Fonte1.Dispose()
-            Fonte2.Dispose()
         End Sub
 
         Private Sub Imprimir_Categoria(ByVal e As System.Drawing.Printing.PrintPageEventArgs)
