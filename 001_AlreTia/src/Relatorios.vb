@@ -594,7 +594,7 @@ Public MustInherit Class Relatorios
             With Me.DataSet.Tables(0)
                 ' For example, a margin height of 1000 gives 62 high slots (62.5 rounds to even),
                 ' and Position 3 starts at Top + 124.
-                LarguraBarra = e.MarginBounds.Height / 16
+                LarguraBarra = e.MarginBounds.Height / Relatorios.ByCategorias.POSITION_MAX
                 Restante = e.MarginBounds.Top + (LarguraBarra * (Me.Position - 1))
 
                 Dim Cor As Categoria.eCor
