@@ -287,18 +287,16 @@ Public Class OpcoesWindow
                     ' FileMode.Create truncates an existing file, so a failed write leaves the old
                     ' configuration lost.
                     Using Writer As New BinaryWriter(New FileStream(Sistema.DATABASE_XML, FileMode.Create))
-                    Dim Key() As Integer = System.Encrypt(DB_Info.ToXML, Nothing)
+                        Dim Key() As Integer = System.Encrypt(DB_Info.ToXML, Nothing)
 
-                    ' BinaryWriter writes this string with a length prefix, then each integer as 4
-                    ' little-endian bytes; three integers give the header plus 12 bytes. Readers
-                    ' must expect exactly this layout.
-                    Writer.Write("ALRETIA     2015    DATABASE     XML     FILE")
+                        ' BinaryWriter writes this string with a length prefix, then each integer
+                        ' as 4 little-endian bytes; three integers give the header plus 12 bytes.
+                        ' Readers must expect exactly this layout.
+                        Writer.Write("ALRETIA     2015    DATABASE     XML     FILE")
 
-                    For Each c As Integer In Key
-                        Writer.Write(c)
-                    Next
-
-                    Writer.Close()
+                        For Each c As Integer In Key
+                            Writer.Write(c)
+                        Next
                     End Using
                     msgRestart = True
                 Catch ex As Exception

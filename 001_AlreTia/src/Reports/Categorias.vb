@@ -63,14 +63,14 @@ Namespace Reports
                 Sistema.Functions.DrawStringRightAligned(e.Graphics, FormatDateTime(Date.Now, DateFormat.ShortDate) & " " & FormatDateTime(Date.Now, DateFormat.LongTime), Fonte_Cabecalho, Brushes.Black, e.MarginBounds.Right, e.MarginBounds.Top + 32)
 
                 Using _Brush As New SolidBrush(Text_Color)
-                .DrawString(My.Resources.Language.CODIGO.ToUpper, Fonte_Bold, _Brush, e.MarginBounds.Left, e.MarginBounds.Top + 80)
-                .DrawString(My.Resources.Language.DESCRICAO.ToUpper, Fonte_Bold, _Brush, e.MarginBounds.Left + 80, e.MarginBounds.Top + 80)
+                    .DrawString(My.Resources.Language.CODIGO.ToUpper, Fonte_Bold, _Brush, e.MarginBounds.Left, e.MarginBounds.Top + 80)
+                    .DrawString(My.Resources.Language.DESCRICAO.ToUpper, Fonte_Bold, _Brush, e.MarginBounds.Left + 80, e.MarginBounds.Top + 80)
 
-                .DrawString(My.Resources.Language.COR.ToUpper, Fonte_Bold, _Brush, e.MarginBounds.Right - 260, e.MarginBounds.Top + 80)
+                    .DrawString(My.Resources.Language.COR.ToUpper, Fonte_Bold, _Brush, e.MarginBounds.Right - 260, e.MarginBounds.Top + 80)
 
-                .DrawString(My.Resources.Language.STATUS.ToUpper, Fonte_Bold, _Brush, e.MarginBounds.Right - 160, e.MarginBounds.Top + 80)
+                    .DrawString(My.Resources.Language.STATUS.ToUpper, Fonte_Bold, _Brush, e.MarginBounds.Right - 160, e.MarginBounds.Top + 80)
 
-                Sistema.Functions.DrawStringRightAligned(e.Graphics, My.Resources.Language.CONTATOS.ToUpper, Fonte_Bold, _Brush, e.MarginBounds.Right, e.MarginBounds.Top + 80)
+                    Sistema.Functions.DrawStringRightAligned(e.Graphics, My.Resources.Language.CONTATOS.ToUpper, Fonte_Bold, _Brush, e.MarginBounds.Right, e.MarginBounds.Top + 80)
                 End Using
 
                 .DrawLine(Pens.Black, e.MarginBounds.Left, e.MarginBounds.Top + 98, e.MarginBounds.Right, e.MarginBounds.Top + 98)
