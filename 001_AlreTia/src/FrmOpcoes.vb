@@ -211,8 +211,9 @@ Public Class FrmOpcoes
                 Close()
             End If
 
-            ' Also reached after the inner catch of the file write, so the view type is saved even when
-            ' writing the file failed. It is skipped when an exception reaches the outer catches.
+            ' Also reached after the inner catch of the file write, so the view type is saved even
+            ' when writing the file failed. It is skipped when an exception reaches the outer
+            ' catches.
             My.Settings.ViewType = ViewType
             My.Settings.Save()
         Catch ex As DatabaseNewerException
