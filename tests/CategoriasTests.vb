@@ -52,8 +52,7 @@ Public Class CategoriasTests
             Assert.AreEqual({"Amigos", CByte(Categoria.eCor.VERMELHO), True}, {Nova("Descricao"), Nova("Cor"), Nova("Status")})
 
             Controle(Form, "BtnLocalizar").PerformClick()
-            Controle(Form, "TxtLocalizar").Text = "TRAB"
-            Dim Busca As New DoWorkEventArgs(Nothing)
+            Dim Busca As New DoWorkEventArgs("TRAB")
             Form.Localizar_DoWork(Nothing, Busca)
             Form.Localizar_RunWorkerCompleted(Nothing, New RunWorkerCompletedEventArgs(Busca.Result, Nothing, False))
             Form.Retornar_Item()

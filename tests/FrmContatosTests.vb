@@ -158,8 +158,7 @@ Public Class FrmContatosTests
         Assert.AreEqual(0, CType(Controle(Janela, "Telas"), TabControl).SelectedIndex)
 
         Chamar(Padrao("FrmCarregando"), "BtnCancelar_Click", Nothing, EventArgs.Empty)
-        Dim Trabalho As New DoWorkEventArgs(Nothing)
-        Caixa("TxtLocalizar").Text = ""
+        Dim Trabalho As New DoWorkEventArgs("")
         Janela.Localizar_DoWork(Nothing, Trabalho)
         Assert.IsEmpty(Trabalho.Result)
         Janela.Localizar_RunWorkerCompleted(Nothing, New RunWorkerCompletedEventArgs(Trabalho.Result, Nothing, False))

@@ -248,7 +248,7 @@ Public Class FrmCategorias
             Dim backgroundworker = New BackgroundWorker()
             AddHandler backgroundworker.DoWork, AddressOf Localizar_DoWork
             AddHandler backgroundworker.RunWorkerCompleted, AddressOf Localizar_RunWorkerCompleted
-            backgroundworker.RunWorkerAsync()
+            backgroundworker.RunWorkerAsync(TxtLocalizar.Text)
         Catch ex As Exception
             MsgBox(ex.Message, MsgBoxStyle.Critical, "AlreTia PRO 2014.3.2")
             TxtLocalizar.Focus()
@@ -457,10 +457,10 @@ Public Class FrmCategorias
         Dim itens As List(Of ListViewItem) = Nothing
         Try
 
-            If TxtLocalizar.Text.Trim = "" Then
+            If CStr(e.Argument).Trim = "" Then
                 ds = Data.GetAll()
             Else
-                ds = Data.Search(TxtLocalizar.Text)
+                ds = Data.Search(e.Argument)
             End If
             With ds.Tables(0)
                 If .Rows.Count > 0 Then

@@ -460,7 +460,7 @@ Public Class FrmContatos
 
             AddHandler worker.DoWork, AddressOf Localizar_DoWork
             AddHandler worker.RunWorkerCompleted, AddressOf Localizar_RunWorkerCompleted
-            worker.RunWorkerAsync()
+            worker.RunWorkerAsync(TxtLocalizar.Text)
 
         Catch ex As Exception
             MsgBox(ex.Message, MsgBoxStyle.Critical + MsgBoxStyle.OkOnly, "AlreTia PRO 2014.3.2")
@@ -824,10 +824,10 @@ Public Class FrmContatos
 
         Try
 
-            If TxtLocalizar.Text.Trim = "" Then
+            If CStr(e.Argument).Trim = "" Then
                 DsContatos = Data.GetAll
             Else
-                DsContatos = Data.Search(TxtLocalizar.Text)
+                DsContatos = Data.Search(e.Argument)
             End If
 
             With DsContatos.Tables(0)

@@ -487,7 +487,7 @@ Public Class FrmPrincipal
     ''' </summary>
     Public Sub ThreadPesquisar_Run()
         Do
-            If Not LastModified = Nothing And Not TxtPesquisar.Text.Trim = String.Empty Then
+            If Not LastModified = Nothing And Not CStr(Me.Invoke(New Func(Of String)(Function() TxtPesquisar.Text))).Trim = String.Empty Then
                 Dim Inicio As DateTime = LastModified
                 Dim Interval As TimeSpan = New TimeSpan(Now.Ticks - Inicio.Ticks)
                 If Interval.TotalMilliseconds >= 750 Then
@@ -508,7 +508,7 @@ Public Class FrmPrincipal
 
     Public Sub Pesquisar_Contatos()
         Try
-            Preencher_Contatos(Contatos.SearchByNome(TxtPesquisar.Text.Trim, Me.SelectedCategoria.Codigo))
+            Preencher_Contatos(Contatos.SearchByNome(CStr(Me.Invoke(New Func(Of String)(Function() TxtPesquisar.Text))).Trim, Me.SelectedCategoria.Codigo))
             Imagem_Pesquisar(eImagemPesquisar.PESQUISAR)
         Catch ex As ThreadAbortException
             Throw
