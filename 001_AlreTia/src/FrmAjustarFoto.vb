@@ -28,14 +28,18 @@ Public Class FrmAjustarFoto
         'Eventual
         PicFoto.Image = Foto.Imagem
         ' A Taxa of 0 means there is no saved framing, so the picture is fitted and centred;
-        ' otherwise the saved X, Y and Taxa are reapplied.
+        ' otherwise the saved X, Y and Taxa, kept in the original DPI by BtnConfirmar_Click, are
+        ' reapplied at the screen's DPI.
         If Foto.Taxa = 0 Then
             Restaurar_Ajustes()
             Ajustar_Tamanho()
             Centralizar_Imagem()
         Else
-            PicFoto.Left = Foto.X
-            PicFoto.Top = Foto.Y
+            Dim Grafi = Me.CreateGraphics
+            Foto.Taxa = Sistema.GetMeasureDPI(Foto.Taxa, Grafi.DpiY)
+            PicFoto.Left = Sistema.GetMeasureDPI(Foto.X, Grafi.DpiX)
+            PicFoto.Top = Sistema.GetMeasureDPI(Foto.Y, Grafi.DpiY)
+            Grafi.Dispose()
             ' Taxa is a percentage of the image size: an 800 px wide image at Taxa 37.5 is shown
             ' 300 px wide.
             PicFoto.Width = Foto.Imagem.Width * (Foto.Taxa / 100)

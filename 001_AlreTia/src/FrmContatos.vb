@@ -1100,9 +1100,13 @@ Public Class FrmContatos
     End Sub
     Private Sub Mostrar_Ajustes()
         If Foto IsNot Nothing Then
+            ' FrmAjustarFoto changes Foto.Taxa in place, so a cancel puts the saved one back.
+            Dim Taxa As Single = Foto.Taxa
             FrmAjustarFoto.Foto = Foto
             If FrmAjustarFoto.ShowDialog() = System.Windows.Forms.DialogResult.OK Then
                 Foto = FrmAjustarFoto.Foto
+            Else
+                Foto.Taxa = Taxa
             End If
             FrmAjustarFoto.Dispose()
             Ajustar_Foto()
@@ -1112,12 +1116,15 @@ Public Class FrmContatos
     End Sub
     Private Sub Ajustar_Foto()
         PicFoto.Image = Foto.Imagem
-        PicFoto.Left = Foto.X
-        PicFoto.Top = Foto.Y
+        ' X, Y and Taxa are kept in the original DPI and are shown at the screen's DPI.
+        Dim Grafi = Me.CreateGraphics
+        PicFoto.Left = Sistema.GetMeasureDPI(Foto.X, Grafi.DpiX)
+        PicFoto.Top = Sistema.GetMeasureDPI(Foto.Y, Grafi.DpiY)
         ' Taxa scales the picture as a percent, e.g. an 800 x 600 image at Taxa 50 gives a 400 x
-        ' 300 box.
-        PicFoto.Width = Foto.Imagem.Width * (Foto.Taxa / 100)
-        PicFoto.Height = Foto.Imagem.Height * (Foto.Taxa / 100)
+        ' 300 box at 96 DPI.
+        PicFoto.Width = Foto.Imagem.Width * (Sistema.GetMeasureDPI(Foto.Taxa, Grafi.DpiY) / 100)
+        PicFoto.Height = Foto.Imagem.Height * (Sistema.GetMeasureDPI(Foto.Taxa, Grafi.DpiY) / 100)
+        Grafi.Dispose()
     End Sub
     ''' <summary>
     ''' A Nothing Foto means Gravar sends no photo for the contact.
