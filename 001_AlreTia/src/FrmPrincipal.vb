@@ -487,7 +487,7 @@ Public Class FrmPrincipal
     ''' </summary>
     Public Sub ThreadPesquisar_Run()
         Do
-            If Not LastModified = Nothing And Not CStr(Me.Invoke(New Func(Of String)(Function() TxtPesquisar.Text))).Trim = String.Empty Then
+            If Not LastModified = Nothing And Not Texto_Pesquisar().Trim = String.Empty Then
                 Dim Inicio As DateTime = LastModified
                 Dim Interval As TimeSpan = New TimeSpan(Now.Ticks - Inicio.Ticks)
                 If Interval.TotalMilliseconds >= 750 Then
@@ -506,9 +506,20 @@ Public Class FrmPrincipal
         Loop
     End Sub
 
+    ''' <summary>
+    ''' The search box's text, read on the UI thread when the search worker asks for it.
+    ''' </summary>
+    Private Function Texto_Pesquisar() As String
+        If Me.InvokeRequired Then
+            Return CStr(Me.Invoke(New Func(Of String)(AddressOf Texto_Pesquisar)))
+        Else
+            Return TxtPesquisar.Text
+        End If
+    End Function
+
     Public Sub Pesquisar_Contatos()
         Try
-            Preencher_Contatos(Contatos.SearchByNome(CStr(Me.Invoke(New Func(Of String)(Function() TxtPesquisar.Text))).Trim, Me.SelectedCategoria.Codigo))
+            Preencher_Contatos(Contatos.SearchByNome(Texto_Pesquisar().Trim, Me.SelectedCategoria.Codigo))
             Imagem_Pesquisar(eImagemPesquisar.PESQUISAR)
         Catch ex As ThreadAbortException
             Throw
